@@ -1,0 +1,22 @@
+Option Explicit On 
+Option Strict On
+Imports System.Management
+Imports System.Drawing
+Imports System.Security.Cryptography
+Imports Microsoft.VisualBasic
+
+Namespace source
+Partial Public Class Cls_Picts_Achievment
+
+#Region ": Public global variables"
+    ''' <summary>
+    ''' These arrays stay Nothing until assigned elsewhere; check before indexing them.
+    ''' </summary>
+    Public указательВерсийКлиента() As String
+    Public указательКодов() As String
+    Public матрицаУказателей() As String
+#End Region
+
+
+End Class
+End Namespace

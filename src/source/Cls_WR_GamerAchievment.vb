@@ -1,0 +1,8 @@
+Namespace source
+''' <summary>
+''' Declares no members, so an instance carries no data of its own.
+''' </summary>
+Public Class Cls_WR_GamerAchievment
+
+End Class
+End Namespace
