@@ -1,5 +1,6 @@
 Namespace source
 Partial Public Class Cls_Texts_Achievment_strings
+    Public массивОписаний() As String
 
     Public Sub New()
         массивОписаний = {"Описание",

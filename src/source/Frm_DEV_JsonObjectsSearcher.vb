@@ -91,7 +91,7 @@ Public Class Frm_DEV_JsonObjectsSearcher
         ' Reads the second replay object, so ReplayObjects must hold at least two entries. Without
         ' a "personal" dictionary only the header is written.
         If ReplayObjects(1).Словари.ContainsKey("personal") Then
-            For Each name In ReplayObjects(1).Словари("personal").Словари.Keys
+            For Each name As String In ReplayObjects(1).Словари("personal").Словари.Keys
                 personal.Add(name, ReplayObjects(1).Словари("personal").Словари(name))
             Next
         End If
@@ -113,7 +113,7 @@ Public Class Frm_DEV_JsonObjectsSearcher
             Next
             ' Rows are "name;value", so sorting orders them by tuple name.
             strs.Sort()
-            For Each str In strs
+            For Each str As String In strs
                 stb.AppendLine("1;" + str)
             Next
             stb.AppendLine(Part3)
@@ -140,7 +140,7 @@ Public Class Frm_DEV_JsonObjectsSearcher
             историяПоиска.Add(txt)
             историяПоиска.Sort()
             ListBox1.Items.Clear()
-            For Each str In историяПоиска
+            For Each str As String In историяПоиска
                 ListBox1.Items.Add(str)
             Next
         End If
@@ -149,7 +149,7 @@ Public Class Frm_DEV_JsonObjectsSearcher
         If историяПоиска.Contains(txt) Then
             историяПоиска.RemoveAt(историяПоиска.IndexOf(txt))
             ListBox1.Items.Clear()
-            For Each str In историяПоиска
+            For Each str As String In историяПоиска
                 ListBox1.Items.Add(str)
             Next
         End If
@@ -253,7 +253,7 @@ Public Class Frm_DEV_JsonObjectsSearcher
         Next
 
         '==== перебираем
-        For Each name In объект.Кортежи.Keys
+        For Each name As String In объект.Кортежи.Keys
             If Искать.В_названиях Then
                 If Искать.ПолноеСовпадение Then
                     ' Exact match is case-sensitive. An empty query matches every tuple.

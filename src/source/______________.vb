@@ -69,6 +69,7 @@ Module Mod_Глобальный
 #Region "ФОРМЫ"
     Friend Property форма_frm_DEV_MiniMapScreenshoter_наЭкране As Boolean = False
     Friend Property форма_MiniMapResearch_наЭкране As Boolean = False
+    Friend Property форма_СборщикPreferencesXml_открыта As Boolean = False
 
 
 #End Region

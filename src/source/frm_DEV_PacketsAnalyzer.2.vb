@@ -5,14 +5,6 @@ Namespace source
 Partial Public Class frm_DEV_PacketsAnalyzer
     Inherits System.Windows.Forms.Form
 
-    Private Property MyPackets As ArrayList
-    Private Property BigPackets As List(Of Integer)
-    Private Property BigPacketsLen As Dictionary(Of Integer, Integer)
-    Private Property clientVersionLong As Long
-    ''' <summary> если ЧтоСчитатьБольшимПакетом = -1 то показываем только те пакеты, которые не нашли ни одним из способов </summary>
-    Private Property ЧтоСчитатьБольшимПакетом As Integer
-    ''' <summary> Только пакет с таким индексом считается текущим. Остальные показываем без команды, только hex</summary>
-    Private Property ТекущийБольшойПакет As Integer
     ''' <summary>
     ''' Columns must exist before any packet is loaded into VirTable.
     ''' </summary>
@@ -22,7 +14,6 @@ Partial Public Class frm_DEV_PacketsAnalyzer
         ЗагрузитьДругойРеплей()
     End Sub
 
-    Private Property VirTable As DataTable
     Sub СоздатьСтолбцыТаблицы()
         ' Cells are addressed by position elsewhere: 1 is ByteValue, 2 is Interpretator and 3 is
         ' ReadedValue. Reordering these columns breaks all interpreters.

@@ -4,30 +4,6 @@ Namespace source
 Partial Public Class frm_DEV_PacketsAnalyzer
     Inherits System.Windows.Forms.Form
 
-    'Он хранит все пакеты.
-    Private Property MyPackets As ArrayList
-
-    ''' <summary>
-    ''' Holds indexes into MyPackets, in file order, of packets longer than
-    ''' ЧтоСчитатьБольшимПакетом.
-    ''' </summary>
-    Private Property BigPackets As List(Of Int32)
-
-    Private Property BigPacketsLen As Dictionary(Of Int32, Int32)
-
-    ''' <summary>
-    ''' This is compared with the length without the 8-byte header; a packet must exceed it, not
-    ''' just equal it.
-    ''' </summary>
-    Private Property ЧтоСчитатьБольшимПакетом As Int32
-
-    ''' <summary>
-    ''' -1 means no big packet has been shown since the last recount.
-    ''' </summary>
-    Private Property ТекущийБольшойПакет As Int32
-
-    Private Property VirTable As DataTable
-
     'Я считаю длины всех пакетов, чтобы не зацикливаться на них.
     Public Sub ПосчитатьДлиныВсехПакетов()
         PacketsCollectionInfo.Reset()

@@ -3,16 +3,6 @@ Namespace source
 Partial Public Class frm_DEV_PacketsAnalyzer
     Inherits Form
 
-    ''' <summary>
-    ''' Raw packets as Byte arrays, indexed by LoadedPacket.numer.
-    ''' </summary>
-    Private Property MyPackets As ArrayList
-    ''' <summary>
-    ''' One row per byte of the loaded packet, so a row index equals the byte offset that
-    ''' currentPacket is read at. Column 1 holds the byte as a decimal string, column 2 a type
-    ''' label, and columns 3 and 4 notes.
-    ''' </summary>
-    Private Property VirTable As DataTable
 
     ''' <summary>
     ''' Labels tags (85), digit strings (73), Int32 (74), Byte (75), Int16 (77) and 113/125 markers,

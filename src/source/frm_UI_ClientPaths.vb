@@ -199,7 +199,7 @@ Public Class frm_UI_ClientPaths
                     ' folder: it gets the client name, no children, and jumps straight to being
                     ' added.
                     Dim dlina As Integer = PlayReplay.arrClientPaths(k).LastIndexOf("\")
-                    Dim newtxt As String = Left(PlayReplay.arrClientPaths(k), dlina)
+                    Dim newtxt As String = Strings.Left(PlayReplay.arrClientPaths(k), dlina)
                     If newtxt = Current_txt Then
                         'добавляем в название его название (если на него есть ссылка внутри клиентов)
                         With newroot
@@ -246,7 +246,7 @@ Public Class frm_UI_ClientPaths
                     ' Values of arrClientDateForSort are used as indexes into the client arrays,
                     ' so children are added in that order rather than in arrClientPaths order.
                     Dim dlina As Integer = PlayReplay.arrClientDateForSort(k)
-                    Dim newtxt As String = Left(PlayReplay.arrClientPaths(dlina), gdlina)
+                    Dim newtxt As String = Strings.Left(PlayReplay.arrClientPaths(dlina), gdlina)
                     If newtxt = Current_txt Then
 
                         ' A client counts as a child only when its file sits exactly one folder

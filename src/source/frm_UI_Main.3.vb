@@ -6,19 +6,6 @@ Namespace source
 Partial Public Class frm_UI_Main
 	Inherits Form
 
-	Public Property WoTdata As Cls_GetWotData
-	Public Property play As cls_ВоспроизвестиРеплей
-	Public Property клиентИгры As Cls_WOT_клиент
-	Public Property шрифты As cls_Шрифты
-	Public Property формаОписанияАчивки As frm_UI_PopUp_AchieveDescription
-	Public Property формаСтатистики As frm_UI_PopUp_GamerStatistic
-	Public Property формаБоевойЭфф As frm_UI_PopUp_BattleEff
-	Public Property формаЭкономики As Frm_UI_PopUp_Economics
-	Public Property формаИнфоКарты As Frm_UI_PopUp_MapInfo
-	Public Property preferencesXml As cls_PreferencesXml
-	Public Property нарисовать As Cls_РисованиеИнтерфейса
-	Public Property последняяПоказаннаяАчивка As String
-	Public Property режимигры As String
 
 	Public Function GetPanelScrollPos(ByVal панель As Panel) As Point
 		' The bar argument 0 reads the horizontal position and 1 the vertical one.

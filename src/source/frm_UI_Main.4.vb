@@ -352,8 +352,6 @@ Partial Public Class frm_UI_Main
         ГорячиеКлавишиЭтойФормы(e)
     End Sub
 
-    Private Property ButtonForward_Visible As Boolean
-    Private Property ButtonBackward_Visible As Boolean
     ''' <summary>
     ''' Right and Left step through replays while the matching flag is set, and otherwise close the
     ''' calling form. Escape always closes it. The form is late-bound and must have Close.

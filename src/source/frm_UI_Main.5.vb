@@ -101,8 +101,8 @@ Partial Public Class frm_UI_Main
             ФайлыВПапке(fils(0))
             ПрочестьФайлКакРеплей(dropFileName, GlobalPref.ReadModes.ForUI)
             РисуемРезультатБоя()
-            НайтиВсехКлиентов()
-            НайтиКлиентаДляРеплея()
+            play.НайтиВсехКлиентов()
+            play.НайтиКлиентаДляРеплея()
         Else
             Label_ПеретащитеРеплей.Visible = True
         End If
@@ -116,8 +116,8 @@ Partial Public Class frm_UI_Main
 
             ПрочестьФайлКакРеплей(fils(0), GlobalPref.ReadModes.ForUI)
             РисуемРезультатБоя()
-            НайтиВсехКлиентов()
-            НайтиКлиентаДляРеплея()
+            play.НайтиВсехКлиентов()
+            play.НайтиКлиентаДляРеплея()
         Else
             Label_ПеретащитеРеплей.Visible = True
         End If
@@ -183,8 +183,8 @@ Partial Public Class frm_UI_Main
         ' the pause.
         If текущийФайлРеплеяНулевойДлины Then Exit Sub
 
-        НайтиВсехКлиентов()
-        НайтиКлиентаДляРеплея()
+        play.НайтиВсехКлиентов()
+        play.НайтиКлиентаДляРеплея()
 
         ' In play-and-close mode nothing is drawn; the replay goes straight to the client.
         If playOpenedFileAndClose Then
@@ -398,7 +398,7 @@ Partial Public Class frm_UI_Main
         If Timer_Маршрут_и_чат.Enabled = False Then Timer_Маршрут_и_чат.Start()
 
         ' Only a clear before loading looks up the client again; the clear after drawing does not.
-        If показатьСтандартныеОБъекты = False Then НайтиКлиентаДляРеплея()
+        If показатьСтандартныеОБъекты = False Then play.НайтиКлиентаДляРеплея()
 
     End Sub
     ''' <summary>
@@ -711,7 +711,7 @@ Partial Public Class frm_UI_Main
             ' Reads the client type from the path in its original case, before it is lowercased
             ' below.
             Dim enumer = клиентИгры.ВычислитьТипКлиентаПоЕхе(клиент)
-            ОбработатьПриЗапускеВоспроизведения(enumer)
+            preferencesXml.ОбработатьПриЗапускеВоспроизведения(enumer)
 
             клиент = LCase(клиент)
 

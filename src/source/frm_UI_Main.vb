@@ -55,12 +55,12 @@ Partial Public Class frm_UI_Main
 	''' Returns 0 when no window matches, so check for 0 before passing the handle on. A Nothing
 	''' class or title matches any window.
 	''' </summary>
-	Public Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As UInteger
+	Public Declare Function FindWindow Lib "user32" Alias "FindWindowA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpClassName As String, ByVal lpWindowName As String) As UInteger
 	''' <summary>
 	''' hWnd1 is the parent and hWnd2 the child after which the search starts, where 0 starts with
 	''' the first child. Returns 0 when nothing matches.
 	''' </summary>
-	Public Declare Function FindWindowEx Lib "user32" Alias "FindWindowExA" (ByVal hWnd1 As UInteger, ByVal hWnd2 As UInteger, ByVal lpsz1 As String, ByVal lpsz2 As String) As UInteger
+	Public Declare Function FindWindowEx Lib "user32" Alias "FindWindowExA" (ByVal hWnd1 As UInteger, ByVal hWnd2 As UInteger, <MarshalAs(UnmanagedType.LPStr)> ByVal lpsz1 As String, ByVal lpsz2 As String) As UInteger
 
 	''' <summary>
 	''' SetLastError lets Marshal.GetLastWin32Error explain a False result. Read it straight after
@@ -82,21 +82,6 @@ Partial Public Class frm_UI_Main
 
 
 #Region "ПЕРЕМЕННЫЕ ФУНКЦИЙ и ОБЪЕКТОВ ФОРМЫ"
-	''' <summary>
-	''' WithEvents lets handlers bind with Handles. Assigning a new object moves those handlers onto
-	''' it and unhooks the old one, and assigning Nothing unhooks them.
-	''' </summary>
-	Dim WithEvents WoTdata As Cls_GetWotData
-	Dim WithEvents play As cls_ВоспроизвестиРеплей
-	Dim WithEvents клиентИгры As Cls_WOT_клиент
-	Public WithEvents шрифты As cls_Шрифты
-	Private WithEvents формаОписанияАчивки As frm_UI_PopUp_AchieveDescription
-	Private WithEvents формаСтатистики As frm_UI_PopUp_GamerStatistic
-	Private WithEvents формаБоевойЭфф As frm_UI_PopUp_BattleEff
-	Private WithEvents формаЭкономики As Frm_UI_PopUp_Economics
-	Private WithEvents формаИнфоКарты As Frm_UI_PopUp_MapInfo
-	Private WithEvents preferencesXml As cls_PreferencesXml
-	Private WithEvents нарисовать As Cls_РисованиеИнтерфейса
 	Private Property последняяПоказаннаяАчивка As String
 	Private Property режимигры As String
 
