@@ -252,18 +252,19 @@ Public Class Cls_GetWotData
 
 
 	''' <summary>
-	''' picts is late-bound, so any table object works if it exposes указательКодов,
-	''' указательВерсийКлиента and матрицаУказателей, and a missing member only fails at run time.
+	''' picts is read through ПолеТаблицы, so any table object works if it has the public fields
+	''' указательКодов, указательВерсийКлиента and матрицаУказателей, and a missing one only fails at
+	''' run time.
 	''' Each row of матрицаУказателей holds one "|"-separated cell per client version, in the order
 	''' of указательВерсийКлиента.
 	''' </summary>
 	Private Function ПолучитьКодИмениФайлаИзМатрицы(ByVal код As String, ByVal версияКлиента As String, ByVal picts As Object)
 		Dim номерКаринки As String = "noImage"
-		Dim указательНаКод As Long = Array.IndexOf(picts.указательКодов, код)
+		Dim указательНаКод As Long = Array.IndexOf(ПолеТаблицы(picts, "указательКодов"), код)
 		If указательНаКод > -1 Then
-			Dim указательНаВерсию As Long = Array.IndexOf(picts.указательВерсийКлиента, версияКлиента)
+			Dim указательНаВерсию As Long = Array.IndexOf(ПолеТаблицы(picts, "указательВерсийКлиента"), версияКлиента)
 			If указательНаКод > -1 And указательНаВерсию > -1 Then
-				Dim строкаВерсий = Split(picts.матрицаУказателей(указательНаКод), "|")
+				Dim строкаВерсий = Split(ПолеТаблицы(picts, "матрицаУказателей")(указательНаКод), "|")
 				If строкаВерсий(указательНаВерсию).Count > 0 Then
 					номерКаринки = строкаВерсий(указательНаВерсию)
 				Else
@@ -282,11 +283,11 @@ Public Class Cls_GetWotData
 	End Function
 	Private Function ПолучитьКодИмениФайлаИзМатрицы_Long(ByVal код As String, ByVal версияКлиента As Long, ByVal picts As Object)
 		Dim номерКаринки As String = "noImage"
-		Dim указательНаКод As Long = Array.IndexOf(picts.указательКодов, код)
+		Dim указательНаКод As Long = Array.IndexOf(ПолеТаблицы(picts, "указательКодов"), код)
 		If указательНаКод > -1 Then
-			Dim указательНаВерсию As Long = Array.IndexOf(picts.указательВерсийКлиента, версияКлиента)
+			Dim указательНаВерсию As Long = Array.IndexOf(ПолеТаблицы(picts, "указательВерсийКлиента"), версияКлиента)
 			If указательНаКод > -1 And указательНаВерсию > -1 Then
-				Dim строкаВерсий = Split(picts.матрицаУказателей(указательНаКод), "|")
+				Dim строкаВерсий = Split(ПолеТаблицы(picts, "матрицаУказателей")(указательНаКод), "|")
 				' Unlike the string variant, an empty cell is not filled from later columns and
 				' gives "noImage".
 				If строкаВерсий(указательНаВерсию).Count > 0 Then номерКаринки = строкаВерсий(указательНаВерсию)
@@ -295,11 +296,11 @@ Public Class Cls_GetWotData
 		Return номерКаринки
 	End Function
 	Private Function ПолучитьСтрокуОписанийИзМатрицы(ByVal код As String, ByVal версияКлиента As String, ByRef textKeys As Object, ByRef textStrings As Object) As String
-		Dim указательНаСтроку As Integer = Array.IndexOf(textKeys.указательКодов, код)
-		Dim указательНаВерсию As Integer = Array.IndexOf(textKeys.указательВерсийКлиента, версияКлиента)
+		Dim указательНаСтроку As Integer = Array.IndexOf(ПолеТаблицы(textKeys, "указательКодов"), код)
+		Dim указательНаВерсию As Integer = Array.IndexOf(ПолеТаблицы(textKeys, "указательВерсийКлиента"), версияКлиента)
 		If указательНаСтроку = -1 Or указательНаВерсию = -1 Then Return "" 'нет такого Кода или Версии
 		'номер строки описаний
-		Dim результатМатрицаУказателей As String = textKeys.матрицаУказателей(указательНаСтроку)
+		Dim результатМатрицаУказателей As String = ПолеТаблицы(textKeys, "матрицаУказателей")(указательНаСтроку)
 		Dim матрицаУказателей = Split(результатМатрицаУказателей, "|")
 		Dim номерСтроки As String = матрицаУказателей(указательНаВерсию)
 		'проверка на пустоту строки
@@ -310,7 +311,15 @@ Public Class Cls_GetWotData
 		Next
 		' textKeys and textStrings must come from the same data set, since the cell's number
 		' indexes массивОписаний directly.
-		Return textStrings.массивОписаний(Convert.ToInt32(номерСтроки))
+		Return ПолеТаблицы(textStrings, "массивОписаний")(Convert.ToInt32(номерСтроки))
+	End Function
+	''' <summary>
+	''' Reads a public field of a table by its exact name. Plain late binding (picts.указательКодов)
+	''' finds no member with a Cyrillic name under Mono, whose case-insensitive member search
+	''' only folds ASCII letters.
+	''' </summary>
+	Private Function ПолеТаблицы(ByVal таблица As Object, ByVal имя As String) As Object
+		Return таблица.GetType().GetField(имя).GetValue(таблица)
 	End Function
 
 	Function ВычислитьВерсию_StatsMap_Long(ByVal clientVersionForPlay As String) As Long

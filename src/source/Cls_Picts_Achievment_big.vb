@@ -1,7 +1,7 @@
 Namespace source
 Partial Public Class Cls_Picts_Achievment_big
     ''' <summary>
-    ''' No initializer, so each array is Nothing until something assigns it.
+    ''' Sub New (Cls_Picts_Achievment_big.2.vb) fills these arrays.
     ''' </summary>
     Public указательВерсийКлиента As String()
 
