@@ -4,30 +4,16 @@ Public Class StartTests
 
     <Fact>
     Public Sub ГлавноеОкноОткрываетсяЧерезЗапускПрограммы()
-        ПодготовитьПапкуКонтента()
-        Dim ошибки As New List(Of Exception)
-        AddHandler Application.ThreadException, Sub(s, e) ошибки.Add(e.Exception)
-        Application.SetUnhandledExceptionMode(UnhandledExceptionMode.CatchException)
-        Dim программа As New Thread(Sub() GetType(frm_UI_Main).Assembly.EntryPoint.Invoke(Nothing, {New String() {}}))
-        программа.SetApartmentState(ApartmentState.STA)
-        программа.Start()
+        ОшибкиОкон.Clear()
+        Dim окно As frm_UI_Main = ЗапуститьПрограмму()
 
-        Dim окно As frm_UI_Main = Nothing
-        Dim надпись As String = ""
-        Dim конец As Date = Now.AddSeconds(40)
-        ' The update check ends with no update server; only then does the window take drops.
-        While Now < конец AndAlso (ГлобальныеПеременныеАвтоОбновления.идетПроверкаОбновлений OrElse GlobalPref.WaitIfUpdate)
-            Thread.Sleep(200)
-        End While
-        Assert.False(ГлобальныеПеременныеАвтоОбновления.идетПроверкаОбновлений OrElse GlobalPref.WaitIfUpdate)
-        окно = Application.OpenForms.OfType(Of frm_UI_Main).First()
-        надпись = CStr(окно.Invoke(Function() окно.Label_ПеретащитеРеплей.Text))
-
-        Assert.StartsWith("Перетащите сюда файл реплея", надпись)
-        Assert.True(CBool(окно.Invoke(Function() окно.Label_ПеретащитеРеплей.Visible)))
+        ' With its picture pack in place the window takes drops at once; the update check runs on.
+        Thread.Sleep(3000)
+        Assert.False(GlobalPref.WaitIfUpdate)
+        Assert.StartsWith("Перетащите сюда файл реплея", НаФорме(окно, Function() окно.Label_ПеретащитеРеплей.Text))
+        Assert.True(НаФорме(окно, Function() окно.Label_ПеретащитеРеплей.Visible))
         окно.Invoke(Sub() окно.Close())
-        Assert.True(программа.Join(10000))
-        Assert.Empty(ошибки)
+        Assert.Empty(ОшибкиОкон)
     End Sub
 
 End Class

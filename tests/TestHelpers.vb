@@ -15,24 +15,89 @@ Public Module ПомощникТестов
     Public Sub ПодготовитьПапкуКонтента()
         Directory.CreateDirectory(ПапкаКонтента)
         If Not File.Exists(Path.Combine(ПапкаКонтента, "content.pkg")) Then File.WriteAllBytes(Path.Combine(ПапкаКонтента, "content.pkg"), {})
+        GlobalPref.Initialize()
     End Sub
 
-    ''' <summary>Runs действие on a new thread and rethrows what it threw.</summary>
-    Public Sub НаПотокеОкон(действие As Action)
+    ''' <summary>Errors that reached the window thread's message loop.</summary>
+    Public ReadOnly Property ОшибкиОкон As New List(Of Exception)
+
+    Private ReadOnly Задания As New Concurrent.BlockingCollection(Of Action)
+    Private ПотокОкон As Thread
+
+    ''' <summary>
+    ''' One thread runs every window of the tests, one job after the other, as one program would: Mono
+    ''' sends the completion of background workers to the first thread that made a window.
+    ''' </summary>
+    Private Sub ПодготовитьПотокОкон()
         ПодготовитьПапкуКонтента()
+        If ПотокОкон Is Nothing Then
+            Application.SetUnhandledExceptionMode(UnhandledExceptionMode.CatchException)
+            AddHandler Application.ThreadException, Sub(s, e) ОшибкиОкон.Add(e.Exception)
+            ПотокОкон = New Thread(Sub()
+                                      For Each задание In Задания.GetConsumingEnumerable()
+                                          задание()
+                                      Next
+                                  End Sub)
+            ПотокОкон.SetApartmentState(ApartmentState.STA)
+            ПотокОкон.IsBackground = True
+            ПотокОкон.Start()
+        End If
+        ' A program left open by an earlier test is closed, so the thread is free for the next job.
+        For Each окно In Application.OpenForms.OfType(Of frm_UI_Main).ToList()
+            окно.Invoke(Sub() окно.Close())
+        Next
+    End Sub
+
+    ''' <summary>Runs действие on the window thread and rethrows what it threw.</summary>
+    Public Sub НаПотокеОкон(действие As Action)
+        ПодготовитьПотокОкон()
         Dim ошибка As Exception = Nothing
-        Dim поток As New Thread(Sub()
-                                    Try
-                                        действие()
-                                    Catch ex As Exception
-                                        ошибка = ex
-                                    End Try
-                                End Sub)
-        поток.SetApartmentState(ApartmentState.STA)
-        поток.Start()
-        поток.Join()
+        Dim готово As New ManualResetEventSlim
+        Задания.Add(Sub()
+                        Try
+                            действие()
+                        Catch ex As Exception
+                            ошибка = ex
+                        Finally
+                            готово.Set()
+                        End Try
+                    End Sub)
+        готово.Wait()
         If ошибка IsNot Nothing Then Throw New Exception(ошибка.Message, ошибка)
     End Sub
+
+    ''' <summary>
+    ''' Starts the program as a user does, with its command line, on the window thread, and returns its
+    ''' main window once it is shown. Touch the window through НаФорме.
+    ''' </summary>
+    Public Function ЗапуститьПрограмму(ParamArray аргументы As String()) As frm_UI_Main
+        ПодготовитьПотокОкон()
+        Dim прежние As List(Of frm_UI_Main) = Application.OpenForms.OfType(Of frm_UI_Main).ToList()
+        Задания.Add(Sub() GetType(frm_UI_Main).Assembly.EntryPoint.Invoke(Nothing, {аргументы}))
+        Dim окно As frm_UI_Main = Nothing
+        Dim конец As Date = Now.AddSeconds(30)
+        While окно Is Nothing AndAlso Now < конец
+            Thread.Sleep(100)
+            окно = Application.OpenForms.OfType(Of frm_UI_Main).Where(Function(ф) Not прежние.Contains(ф) AndAlso ф.IsHandleCreated AndAlso ф.Visible).FirstOrDefault()
+        End While
+        Assert.NotNull(окно)
+        Return окно
+    End Function
+
+    ''' <summary>Runs действие on the window's thread and returns its result.</summary>
+    Public Function НаФорме(Of T)(окно As Form, действие As Func(Of T)) As T
+        Return CType(окно.Invoke(действие), T)
+    End Function
+
+    ''' <summary>Waits, leaving the window's thread free, until условие (checked on that thread) holds.</summary>
+    Public Function ЖдатьНаФорме(окно As Form, условие As Func(Of Boolean), Optional секунд As Integer = 20) As Boolean
+        Dim конец As Date = Now.AddSeconds(секунд)
+        While Now < конец
+            If НаФорме(окно, условие) Then Return True
+            Thread.Sleep(100)
+        End While
+        Return False
+    End Function
 
     ''' <summary>Processes window messages until условие holds; False when секунд pass first.</summary>
     Public Function ЖдатьПока(условие As Func(Of Boolean), Optional секунд As Integer = 20) As Boolean

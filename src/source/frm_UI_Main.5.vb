@@ -99,7 +99,7 @@ Partial Public Class frm_UI_Main
 
         If fils.Count > 0 Then
             ФайлыВПапке(fils(0))
-            ПрочестьФайлКакРеплей(dropFileName, GlobalPref.ReadModes.ForUI)
+            ПрочестьФайлКакРеплей(fils(0), GlobalPref.ReadModes.ForUI)
             РисуемРезультатБоя()
             play.НайтиВсехКлиентов()
             play.НайтиКлиентаДляРеплея()
