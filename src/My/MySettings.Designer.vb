@@ -123,6 +123,30 @@ Namespace My
                 Me("bAutoProxy") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://api.worldoftanks.")>  _
+        Public Property sStatisticsApi() As String
+            Get
+                Return CType(Me("sStatisticsApi"),String)
+            End Get
+            Set
+                Me("sStatisticsApi") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("updates.example")>  _
+        Public Property sUpdatesHost() As String
+            Get
+                Return CType(Me("sUpdatesHost"),String)
+            End Get
+            Set
+                Me("sUpdatesHost") = value
+            End Set
+        End Property
     End Class
 End Namespace
 

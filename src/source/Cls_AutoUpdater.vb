@@ -724,7 +724,7 @@ Public Class cls_AutoUpdater
 
         Try
             Dim client As New System.Net.WebClient
-            Dim byteZipFileContent() As Byte = client.DownloadData("http://updates.example/updates/wotreplaysreader.crc32.zip")
+            Dim byteZipFileContent() As Byte = client.DownloadData("http://" & My.Settings.sUpdatesHost & "/updates/wotreplaysreader.crc32.zip")
             Dim stream As System.IO.MemoryStream
 
             stream = tempReaderPack.GetFileStreamFromBinaryArch(GlobalPref.LibsPath, byteZipFileContent, "wotreplaysreader.crc32", True, "")

@@ -7,7 +7,10 @@ Public Class Cls_WR_StatisticsCalculator
     ''' </summary>
     Public Property WG_ID As String = ""
 
-    Private ReadOnly НачалоСсылки As String = "https://api.worldoftanks."
+    ''' <summary>
+    ''' The API's address without the cluster's domain ending (ru, eu, com, asia), which follows it.
+    ''' </summary>
+    Private ReadOnly НачалоСсылки As String = My.Settings.sStatisticsApi
     Private ReadOnly Домен_RU As String = НачалоСсылки & "ru"
     Private ReadOnly Домен_EU As String = НачалоСсылки & "eu"
     Private ReadOnly Домен_NA As String = НачалоСсылки & "com"

@@ -358,7 +358,7 @@ Partial Public Class frm_UI_Main
 	End Sub
 
 	Public Function CheckWG() As Boolean
-		Dim url = "https://api.worldoftanks.ru/wot/encyclopedia/info/?application_id=" & myAppStartID
+		Dim url = My.Settings.sStatisticsApi & "ru/wot/encyclopedia/info/?application_id=" & myAppStartID
 
 		Using wc As New WebClient()
 			' Default credentials let the request pass a proxy that requires Windows
