@@ -8,7 +8,10 @@ Public Class StartTests
         Dim ошибки As New List(Of Exception)
         AddHandler Application.ThreadException, Sub(s, e) ошибки.Add(e.Exception)
         Application.SetUnhandledExceptionMode(UnhandledExceptionMode.CatchException)
-        Dim программа As New Thread(Sub() GetType(frm_UI_Main).Assembly.EntryPoint.Invoke(Nothing, {New String() {}}))
+        Dim программа As New Thread(Sub()
+                                        ПоставитьКонтекстПотокаОкон()
+                                        GetType(frm_UI_Main).Assembly.EntryPoint.Invoke(Nothing, {New String() {}})
+                                    End Sub)
         программа.SetApartmentState(ApartmentState.STA)
         программа.Start()
 
@@ -27,6 +30,7 @@ Public Class StartTests
         Assert.True(CBool(окно.Invoke(Function() окно.Label_ПеретащитеРеплей.Visible)))
         окно.Invoke(Sub() окно.Close())
         Assert.True(программа.Join(10000))
+        WindowsFormsSynchronizationContext.AutoInstall = True
         Assert.Empty(ошибки)
     End Sub
 

@@ -45,4 +45,38 @@ Public Module ПомощникТестов
         Return условие()
     End Function
 
+    ''' <summary>
+    ''' Mono's WindowsFormsSynchronizationContext posts to the first window thread of the process
+    ''' only, so a BackgroundWorker started on a later one never completes. Called first on a new
+    ''' window thread, this sends its posts to that thread; WindowsFormsSynchronizationContext.AutoInstall
+    ''' (shared by all threads) is to be set back to True once the thread has ended.
+    ''' </summary>
+    Public Sub ПоставитьКонтекстПотокаОкон()
+        WindowsFormsSynchronizationContext.AutoInstall = False
+        SynchronizationContext.SetSynchronizationContext(New КонтекстПотокаОкон)
+    End Sub
+
 End Module
+
+''' <summary>The synchronization context of ПоставитьКонтекстПотокаОкон: posts to the thread that made it.</summary>
+Public Class КонтекстПотокаОкон
+    Inherits SynchronizationContext
+
+    Private ReadOnly элемент As New Control
+
+    Public Sub New()
+        Dim создать = элемент.Handle
+    End Sub
+
+    Public Overrides Sub Post(d As SendOrPostCallback, state As Object)
+        элемент.BeginInvoke(d, state)
+    End Sub
+
+    Public Overrides Sub Send(d As SendOrPostCallback, state As Object)
+        элемент.Invoke(d, state)
+    End Sub
+
+    Public Overrides Function CreateCopy() As SynchronizationContext
+        Return Me
+    End Function
+End Class
