@@ -71,9 +71,8 @@ Public Module ПомощникТестов
     ''' main window once it is shown. Touch the window through НаФорме.
     ''' </summary>
     Public Function ЗапуститьПрограмму(ParamArray аргументы As String()) As frm_UI_Main
-        ПодготовитьПотокОкон()
         Dim прежние As List(Of frm_UI_Main) = Application.OpenForms.OfType(Of frm_UI_Main).ToList()
-        Задания.Add(Sub() GetType(frm_UI_Main).Assembly.EntryPoint.Invoke(Nothing, {аргументы}))
+        НачатьПрограмму(аргументы)
         Dim окно As frm_UI_Main = Nothing
         Dim конец As Date = Now.AddSeconds(30)
         While окно Is Nothing AndAlso Now < конец
@@ -82,6 +81,20 @@ Public Module ПомощникТестов
         End While
         Assert.NotNull(окно)
         Return окно
+    End Function
+
+    ''' <summary>Starts the program on the window thread; the event is set when the program has ended.</summary>
+    Public Function НачатьПрограмму(ParamArray аргументы As String()) As ManualResetEventSlim
+        ПодготовитьПотокОкон()
+        Dim кончилась As New ManualResetEventSlim
+        Задания.Add(Sub()
+                        Try
+                            GetType(frm_UI_Main).Assembly.EntryPoint.Invoke(Nothing, {аргументы})
+                        Finally
+                            кончилась.Set()
+                        End Try
+                    End Sub)
+        Return кончилась
     End Function
 
     ''' <summary>Runs действие on the window's thread and returns its result.</summary>
