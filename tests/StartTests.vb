@@ -15,8 +15,10 @@ Public Class StartTests
         Dim окно As frm_UI_Main = Nothing
         Dim надпись As String = ""
         Dim конец As Date = Now.AddSeconds(40)
-        ' The update check ends with no update server; only then does the window take drops.
-        While Now < конец AndAlso (ГлобальныеПеременныеАвтоОбновления.идетПроверкаОбновлений OrElse GlobalPref.WaitIfUpdate)
+        ' The update check ends with no update server; only then does the window take drops. The
+        ' check's flag stays down once an earlier test has run the program, so the window is awaited too.
+        While Now < конец AndAlso (Application.OpenForms.OfType(Of frm_UI_Main).Count = 0 OrElse
+                ГлобальныеПеременныеАвтоОбновления.идетПроверкаОбновлений OrElse GlobalPref.WaitIfUpdate)
             Thread.Sleep(200)
         End While
         Assert.False(ГлобальныеПеременныеАвтоОбновления.идетПроверкаОбновлений OrElse GlobalPref.WaitIfUpdate)

@@ -294,6 +294,9 @@ Partial Public Class frm_UI_Main
     ''' </summary>
     Public Function НайтиЯрлык(ExePath As String, Optional Автозагрузка As Boolean = False) As String
         Dim files() As String
+        ' Windows always has a desktop folder; Mono names ~/Desktop even when it is missing, and
+        ' listing or saving into a missing folder throws, so it is made here.
+        System.IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
         files = System.IO.Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
         ' The Desktop listing is replaced, not merged, so autoload mode looks only in Startup.
         If Автозагрузка Then files = System.IO.Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.Startup))

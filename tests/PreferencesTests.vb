@@ -1,0 +1,135 @@
+Imports System.Threading
+Imports Microsoft.Win32
+
+''' <summary>
+''' Issue 11: the program settings window and the preferences.xml settings window, driven through
+''' the main window's menu and the windows' own click and close routines, in a home folder of the
+''' test's own (shortcut folder, Mono's registry store and the settings file live there).
+''' </summary>
+Public Class PreferencesTests
+
+    Private Const Ключ As String = "Software\Classes\.wotreplay\shell"
+
+    ''' <summary>Starts the program as a user does and waits until its window takes drops.</summary>
+    Private Shared Function ЗапуститьПрограмму(ByRef программа As Thread) As frm_UI_Main
+        ПодготовитьПапкуКонтента()
+        программа = New Thread(Sub() GetType(frm_UI_Main).Assembly.EntryPoint.Invoke(Nothing, {New String() {}}))
+        программа.SetApartmentState(ApartmentState.STA)
+        программа.Start()
+        Dim конец As Date = Now.AddSeconds(40)
+        While Now < конец AndAlso (Application.OpenForms.OfType(Of frm_UI_Main).Count = 0 OrElse
+                ГлобальныеПеременныеАвтоОбновления.идетПроверкаОбновлений OrElse GlobalPref.WaitIfUpdate)
+            Thread.Sleep(200)
+        End While
+        Assert.False(ГлобальныеПеременныеАвтоОбновления.идетПроверкаОбновлений OrElse GlobalPref.WaitIfUpdate)
+        Return Application.OpenForms.OfType(Of frm_UI_Main).First()
+    End Function
+
+    ''' <summary>The tests' home folder starts with no desktop folder; the program makes it.</summary>
+    Private Shared Function Ярлык() As String
+        Return Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), "WoT TelriDex.lnk")
+    End Function
+
+    Private Shared Function ФайлНастроек() As String()
+        Return Split(File.ReadAllLines(GlobalPref.ФайлБулевыхНастроек)(0), "|")
+    End Function
+
+    <Fact>
+    Public Sub НастройкиПрограммыПрименяютсяСохраняютсяИЧитаютсяПослеПерезапуска()
+        Dim программа As Thread = Nothing
+        Dim окно = ЗапуститьПрограмму(программа)
+        Dim настройки As frm_UI_Preferences = Nothing
+        окно.Invoke(Sub()
+                        окно.НастройкиToolStripMenuItem3.PerformClick()
+                        настройки = Application.OpenForms.OfType(Of frm_UI_Preferences).First()
+                        For Each надпись In {настройки.Label_01, настройки.Label_02, настройки.Label_03, настройки.Label_04}
+                            настройки.ЩёлкнутЭлементИнтерфейса(надпись)
+                        Next
+                        настройки.ЗакрытьНастройки()
+                    End Sub)
+
+        Assert.Contains("TargetPath=" & Application.ExecutablePath, File.ReadAllLines(Ярлык()))
+        Assert.Equal("aplay", Registry.CurrentUser.OpenSubKey(Ключ).GetValue(""))
+        Assert.EndsWith("""%1"" ", CStr(Registry.CurrentUser.OpenSubKey(Ключ & "\aopen\command").GetValue("")))
+        Assert.Equal({"True", "True", "True", "True", "False"}, ФайлНастроек().Take(5))
+
+        ' A restart reads the file back into the window's toggles. (The program's modules are
+        ' touched on its own thread only, where their first use makes its windows.)
+        Dim прочитано As Boolean() = Nothing
+        окно.Invoke(Sub()
+                        Mod_Глобальный.pref_ярлыкНаСтоле = False
+                        Mod_Глобальный.pref_показыватьЧистыеСереброИОпыт = False
+                        ЗагрузитьНастройки()
+                        настройки.ПрочестьПеременныеВМассивЧекбоксов()
+                        прочитано = prefs.состояниеЧекбоксов_UI_Preferences.Take(7).ToArray()
+                    End Sub)
+        Assert.Equal({False, True, True, True, True, False, False}, прочитано)
+
+        ' Switching the shortcut off removes every shortcut to the program, under any name, and
+        ' only those.
+        Dim рабочийСтол = Path.GetDirectoryName(Ярлык())
+        File.Copy(Ярлык(), Path.Combine(рабочийСтол, "копия.lnk"))
+        File.WriteAllText(Path.Combine(рабочийСтол, "чужой.lnk"), "TargetPath=/other.exe")
+        окно.Invoke(Sub()
+                        окно.НастройкиToolStripMenuItem3.PerformClick()
+                        For Each картинка In {настройки.PictureBox_01, настройки.PictureBox_02, настройки.PictureBox_03}
+                            настройки.ЩёлкнутЭлементИнтерфейса(картинка)
+                        Next
+                        настройки.ЗакрытьНастройки()
+                    End Sub)
+        Assert.Equal({Path.Combine(рабочийСтол, "чужой.lnk")}, Directory.GetFiles(рабочийСтол))
+        Assert.Null(Registry.CurrentUser.OpenSubKey(Ключ & "\aopen"))
+        Assert.Null(Registry.CurrentUser.OpenSubKey(Ключ & "\aplay"))
+        Assert.Equal({"False", "False", "False", "True"}, ФайлНастроек().Take(4))
+
+        ' Closing the settings window (Alt+F4) closes the program.
+        окно.Invoke(Sub()
+                        окно.НастройкиToolStripMenuItem3.PerformClick()
+                        настройки.Close()
+                    End Sub)
+        Assert.True(программа.Join(10000))
+    End Sub
+
+    <Fact>
+    Public Sub НастройкиPreferencesXmlСохраняютсяИПоказываютсяСнова()
+        Dim программа As Thread = Nothing
+        Dim окно = ЗапуститьПрограмму(программа)
+        Dim видны As New List(Of Boolean)
+        окно.Invoke(Sub()
+                        окно.НастройкиКлиентаИгрыToolStripMenuItem.PerformClick()
+                        Dim ф = Application.OpenForms.OfType(Of frm_UI_prefs_XML).First()
+                        видны.Add(ф.Label_02.Visible)
+                        ф.ЩёлкнутЭлементИнтерфейса(ф.Label_01)
+                        ф.ЩёлкнутЭлементИнтерфейса(ф.Label_02)
+                        ф.ЩёлкнутЭлементИнтерфейса(ф.PictureBox_03)
+                        видны.AddRange({ф.Label_02.Visible, ф.Label_03.Visible, ф.Label_As_Button2.Visible})
+                        ф.ЗакрытьНастройки()
+                        Mod_Глобальный.pref_защититьБоевойФайлНастроек = False
+                        ЗагрузитьНастройки()
+                        ф.ПрочестьПеременныеВМассивЧекбоксов()
+                        окно.НастройкиКлиентаИгрыToolStripMenuItem.PerformClick()
+                        видны.Add(ф.Label_03.Visible)
+                        ф.ЗакрытьНастройки()
+                    End Sub)
+
+        ' Options 2 and 3 show only under option 1; no templates here, so no reset button.
+        Assert.Equal({False, True, True, False, True}, видны)
+        Assert.Equal({"True", "True", "True"}, ФайлНастроек().Skip(5).Take(3))
+        окно.Invoke(Sub() окно.Close())
+        Assert.True(программа.Join(10000))
+    End Sub
+
+    <Fact>
+    Public Sub СнятиеАссоциацииОставляетКомандуИгрыАГлавныйГлаголСледуетЗаВоспроизведением()
+        Registry.CurrentUser.CreateSubKey(Ключ & "\open\command").SetValue("", "game.exe ""%1""")
+        Reestr(True, False)
+        Assert.Equal("aopen", Registry.CurrentUser.OpenSubKey(Ключ).GetValue(""))
+        Reestr(True, True)
+        Assert.Equal("aplay", Registry.CurrentUser.OpenSubKey(Ключ).GetValue(""))
+        Reestr(False)
+        Assert.Equal({"open"}, Registry.CurrentUser.OpenSubKey(Ключ).GetSubKeyNames())
+        Assert.Equal("game.exe ""%1""", Registry.CurrentUser.OpenSubKey(Ключ & "\open\command").GetValue(""))
+        Registry.CurrentUser.DeleteSubKeyTree("Software\Classes\.wotreplay")
+    End Sub
+
+End Class
