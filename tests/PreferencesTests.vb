@@ -1,0 +1,134 @@
+Imports System.Threading
+Imports Microsoft.Win32
+
+''' <summary>
+''' Issue 11: the program settings window and the preferences.xml settings window, driven through
+''' the main window's menu and the windows' own click and close routines, in a home folder of the
+''' test's own (shortcut folder, Mono's registry store and the settings file live there).
+''' </summary>
+Public Class PreferencesTests
+
+    Private Const Ключ As String = "Software\Classes\.wotreplay\shell"
+
+    ''' <summary>Starts the program as a user does; кончилась is set when it has ended.</summary>
+    Private Shared Function ЗапуститьПрограммуДо(ByRef кончилась As ManualResetEventSlim) As frm_UI_Main
+        Dim прежние As List(Of frm_UI_Main) = Application.OpenForms.OfType(Of frm_UI_Main).ToList()
+        кончилась = НачатьПрограмму()
+        Dim конец As Date = Now.AddSeconds(40)
+        Dim окно As frm_UI_Main = Nothing
+        While окно Is Nothing AndAlso Now < конец
+            Thread.Sleep(100)
+            окно = Application.OpenForms.OfType(Of frm_UI_Main).Where(Function(ф) Not прежние.Contains(ф) AndAlso ф.IsHandleCreated AndAlso ф.Visible).FirstOrDefault()
+        End While
+        Assert.False(GlobalPref.WaitIfUpdate)
+        Return окно
+    End Function
+
+    ''' <summary>The tests' home folder starts with no desktop folder; the program makes it.</summary>
+    Private Shared Function Ярлык() As String
+        Return Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), "WoT TelriDex.lnk")
+    End Function
+
+    Private Shared Function ФайлНастроек() As String()
+        Return Split(File.ReadAllLines(GlobalPref.ФайлБулевыхНастроек)(0), "|")
+    End Function
+
+    <Fact>
+    Public Sub НастройкиПрограммыПрименяютсяСохраняютсяИЧитаютсяПослеПерезапуска()
+        Dim программа As ManualResetEventSlim = Nothing
+        Dim окно = ЗапуститьПрограммуДо(программа)
+        Dim настройки As frm_UI_Preferences = Nothing
+        окно.Invoke(Sub()
+                        окно.НастройкиToolStripMenuItem3.PerformClick()
+                        настройки = Application.OpenForms.OfType(Of frm_UI_Preferences).First()
+                        For Each надпись In {настройки.Label_01, настройки.Label_02, настройки.Label_03, настройки.Label_04}
+                            настройки.ЩёлкнутЭлементИнтерфейса(надпись)
+                        Next
+                        настройки.ЗакрытьНастройки()
+                    End Sub)
+
+        Assert.Contains("TargetPath=" & Application.ExecutablePath, File.ReadAllLines(Ярлык()))
+        Assert.Equal("aplay", Registry.CurrentUser.OpenSubKey(Ключ).GetValue(""))
+        Assert.EndsWith("""%1"" ", CStr(Registry.CurrentUser.OpenSubKey(Ключ & "\aopen\command").GetValue("")))
+        Assert.Equal({"True", "True", "True", "True", "False"}, ФайлНастроек().Take(5))
+
+        ' A restart reads the file back into the window's toggles. (The program's modules are
+        ' touched on its own thread only, where their first use makes its windows.)
+        Dim прочитано As Boolean() = Nothing
+        окно.Invoke(Sub()
+                        Mod_Глобальный.pref_ярлыкНаСтоле = False
+                        Mod_Глобальный.pref_показыватьЧистыеСереброИОпыт = False
+                        ЗагрузитьНастройки()
+                        настройки.ПрочестьПеременныеВМассивЧекбоксов()
+                        прочитано = prefs.состояниеЧекбоксов_UI_Preferences.Take(7).ToArray()
+                    End Sub)
+        Assert.Equal({False, True, True, True, True, False, False}, прочитано)
+
+        ' Switching the shortcut off removes every shortcut to the program, under any name, and
+        ' only those.
+        Dim рабочийСтол = Path.GetDirectoryName(Ярлык())
+        File.Copy(Ярлык(), Path.Combine(рабочийСтол, "копия.lnk"))
+        File.WriteAllText(Path.Combine(рабочийСтол, "чужой.lnk"), "TargetPath=/other.exe")
+        окно.Invoke(Sub()
+                        окно.НастройкиToolStripMenuItem3.PerformClick()
+                        For Each картинка In {настройки.PictureBox_01, настройки.PictureBox_02, настройки.PictureBox_03}
+                            настройки.ЩёлкнутЭлементИнтерфейса(картинка)
+                        Next
+                        настройки.ЗакрытьНастройки()
+                    End Sub)
+        Assert.Equal({Path.Combine(рабочийСтол, "чужой.lnk")}, Directory.GetFiles(рабочийСтол))
+        Assert.Null(Registry.CurrentUser.OpenSubKey(Ключ & "\aopen"))
+        Assert.Null(Registry.CurrentUser.OpenSubKey(Ключ & "\aplay"))
+        Assert.Equal({"False", "False", "False", "True"}, ФайлНастроек().Take(4))
+
+        ' Closing the settings window (Alt+F4) closes the program.
+        окно.Invoke(Sub()
+                        окно.НастройкиToolStripMenuItem3.PerformClick()
+                        настройки.Close()
+                    End Sub)
+        Assert.True(программа.Wait(10000))
+    End Sub
+
+    <Fact>
+    Public Sub НастройкиPreferencesXmlСохраняютсяИПоказываютсяСнова()
+        Dim программа As ManualResetEventSlim = Nothing
+        Dim окно = ЗапуститьПрограммуДо(программа)
+        Dim видны As New List(Of Boolean)
+        окно.Invoke(Sub()
+                        окно.НастройкиКлиентаИгрыToolStripMenuItem.PerformClick()
+                        Dim ф = Application.OpenForms.OfType(Of frm_UI_prefs_XML).First()
+                        видны.Add(ф.Label_02.Visible)
+                        ф.ЩёлкнутЭлементИнтерфейса(ф.Label_01)
+                        ф.ЩёлкнутЭлементИнтерфейса(ф.Label_02)
+                        ф.ЩёлкнутЭлементИнтерфейса(ф.PictureBox_03)
+                        видны.AddRange({ф.Label_02.Visible, ф.Label_03.Visible, ф.Label_As_Button2.Visible})
+                        ф.ЗакрытьНастройки()
+                        Mod_Глобальный.pref_защититьБоевойФайлНастроек = False
+                        ЗагрузитьНастройки()
+                        ф.ПрочестьПеременныеВМассивЧекбоксов()
+                        окно.НастройкиКлиентаИгрыToolStripMenuItem.PerformClick()
+                        видны.Add(ф.Label_03.Visible)
+                        ф.ЗакрытьНастройки()
+                    End Sub)
+
+        ' Options 2 and 3 show only under option 1; no templates here, so no reset button.
+        Assert.Equal({False, True, True, False, True}, видны)
+        Assert.Equal({"True", "True", "True"}, ФайлНастроек().Skip(5).Take(3))
+        окно.Invoke(Sub() окно.Close())
+        Assert.True(программа.Wait(10000))
+    End Sub
+
+    <Fact>
+    Public Sub СнятиеАссоциацииОставляетКомандуИгрыАГлавныйГлаголСледуетЗаВоспроизведением()
+        Registry.CurrentUser.CreateSubKey(Ключ & "\open\command").SetValue("", "game.exe ""%1""")
+        Reestr(True, False)
+        Assert.Equal("aopen", Registry.CurrentUser.OpenSubKey(Ключ).GetValue(""))
+        Reestr(True, True)
+        Assert.Equal("aplay", Registry.CurrentUser.OpenSubKey(Ключ).GetValue(""))
+        Reestr(False)
+        Assert.Equal({"open"}, Registry.CurrentUser.OpenSubKey(Ключ).GetSubKeyNames())
+        Assert.Equal("game.exe ""%1""", Registry.CurrentUser.OpenSubKey(Ключ & "\open\command").GetValue(""))
+        Registry.CurrentUser.DeleteSubKeyTree("Software\Classes\.wotreplay")
+    End Sub
+
+End Class
