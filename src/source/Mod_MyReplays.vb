@@ -57,6 +57,11 @@ Public Module Mod_MyReplays
             ThisReplay.FileOnHdd.ThisIsReplay = True
 
             If режим = GlobalPref.ReadModes.ForRename Then ЗаполнитьИменаДляСортировки()
+            If режим = GlobalPref.ReadModes.ForTypeCompDescrSearch Then
+                ' The codes the vehicle table does not know, as "typeCompDescr TAB vehicleType" lines.
+                ThisReplay.CommonInfo.Неизвестные_typeCompDescr = String.Join(vbCrLf, ThisReplay.Matrix.CollectionOf_typeCompDescr.
+                    Where(Function(п) ДанныеWot.Получить_typeCompDescr_по_коду_vehicleType(п.Value) <> п.Key).Select(Function(п) п.Key & vbTab & п.Value))
+            End If
             If режим = GlobalPref.ReadModes.ForUI Then
                 ThisReplay.UI_Prefs.PopUpEconomics = New Cls_РисованиеИнтерфейса().ЭкономикуОпыт()
             End If
@@ -569,11 +574,11 @@ Public Module Mod_MyReplays
                 Dim автор As Cls_WR_Gamer = ThisReplay.Arena.Gamers(ThisReplay.Author.BattleId)
                 .ПодробнаяТаблицаРезультатов_новыйUI = автор.ПолучитьЛевуюПанельДляФормыИтогов() & автор.ПолучитьПравуюПанельДляФормыИтогов()
             End If
-            ' How the vehicles ended: "reason x count" for each death reason, as in "0 x 5,1 x 2".
+            ' How the vehicles ended: "<reason>x<count>" for each death reason, as in "0x5,1x2".
             .ХешКодовУничтожения = String.Join(",", ThisReplay.Arena.Gamers.Values.
                 SelectMany(Function(г) г.Vehicles.Values).Where(Function(м) м.Tags.ContainsKey("deathReason")).
                 GroupBy(Function(м) м.Tags("deathReason")).OrderBy(Function(г) г.Key).
-                Select(Function(г) г.Key & " x " & г.Count()))
+                Select(Function(г) г.Key & "x" & г.Count()))
         End With
         ThisReplay.Arena.RollPrefs.КолвоНеЖивыхИгроков = ThisReplay.Arena.Gamers.Values.Where(Function(г) Not г.IsAlive).Count
         ThisReplay.Arena.RollPrefs.ВБоюЕстьАнонимы = ThisReplay.Arena.Gamers.Values.Any(Function(г) г.АнонимныйНикВлючен)

@@ -59,7 +59,8 @@ Public Class cls_PreferencesXml
     End Sub
 
     Sub ОбработатьПриЗапускеВоспроизведения(типКлиента As String)
-        If Not pref_защититьБоевойФайлНастроек Then Exit Sub
+        ' While the preferences.xml collector is open, the client's file is the collector's to keep.
+        If Not pref_защититьБоевойФайлНастроек OrElse форма_СборщикPreferencesXml_открыта Then Exit Sub
 
         Dim ПутьWot As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Wargaming.net\WorldOfTanks")
         Dim ПутьWotSB As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Wargaming.net\WorldOfTanks SB")
@@ -126,7 +127,7 @@ Public Class cls_PreferencesXml
     End Sub
 
     Sub ОбработатьПриЗавершенииВоспроизведения()
-        If Not pref_защититьБоевойФайлНастроек Then Exit Sub
+        If Not pref_защититьБоевойФайлНастроек OrElse форма_СборщикPreferencesXml_открыта Then Exit Sub
 
         Dim ПутьWot As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Wargaming.net\WorldOfTanks")
         Dim ПутьWotSB As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Wargaming.net\WorldOfTanks SB")

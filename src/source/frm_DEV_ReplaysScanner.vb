@@ -250,6 +250,10 @@ Public Class frm_DEV_ReplaysScanner
             ПрочестьФайлКакРеплей(file, GlobalPref.ReadModes.ForTypeCompDescrSearch)
 
             проверено += 1
+            If ThisReplay.FileOnHdd.ThisIsReplay Then
+                обработано += 1
+                ЗаписатьНеизвестные_typeCompDescr()
+            End If
 
             ' The pause is checked only between files, every 100 ms, so the current file always
             ' finishes first.
@@ -280,6 +284,19 @@ Public Class frm_DEV_ReplaysScanner
 
         результатСканирования = "Готово!" & vbNewLine & Now & vbNewLine & "Общее время: " & ПолучитьСтрокуИзТиков(sumTics) & vbNewLine & "Поиск реплеев занял: " & ПолучитьСтрокуИзТиков(перебор) & vbNewLine & "Проверено: " & проверено & vbNewLine & "Внесено в базу: " & обработано & vbNewLine & "Реплеев в секунду: " & readFilesPerSecond & " шт." & vbNewLine & "Среднее время на реплей: " & lineTics & " сек." & vbNewLine & "(все подстановки обновлены)"
 
+    End Sub
+
+    ''' <summary>
+    ''' Each typeCompDescr of the replay that the vehicle table does not know gets a file of its own
+    ''' in папка_typeCompDescr, named by the code and holding the vehicle's code.
+    ''' </summary>
+    Sub ЗаписатьНеизвестные_typeCompDescr()
+        For Each строка As String In Split(ThisReplay.CommonInfo.Неизвестные_typeCompDescr, vbCrLf)
+            If строка = "" Then Continue For
+            Dim код() As String = Split(строка, vbTab)
+            Directory.CreateDirectory(папка_typeCompDescr)
+            File.WriteAllText(Path.Combine(папка_typeCompDescr, код(0) & ".txt"), код(1))
+        Next
     End Sub
 
     Public Function ПолучитьСтрокуИзТиков(ByVal allTicks As Long)

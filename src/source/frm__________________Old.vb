@@ -538,6 +538,8 @@ Public Class frm_DEV_ПоискУникальных
 
                 Try
                     ПрочестьФайлКакРеплей(ТекущийРеплей, GlobalPref.ReadModes.ForUnicSearch)
+                    ' A file the reader could not read goes to the bad folder, as a failed read does.
+                    If Not ThisReplay.FileOnHdd.ThisIsReplay Then Throw New IO.InvalidDataException(ТекущийРеплей)
                     ' The pause button takes effect here, after the current file has been read and
                     ' before anything is written for it. The loop polls once a second. While
                     ' paused, the close item is enabled, and closing the form then stores the
