@@ -59,6 +59,7 @@ Public Module Mod_MyReplays
             If режим = GlobalPref.ReadModes.ForRename Then ЗаполнитьИменаДляСортировки()
             If режим = GlobalPref.ReadModes.ForUI Then
                 ThisReplay.UI_Prefs.PopUpEconomics = New Cls_РисованиеИнтерфейса().ЭкономикуОпыт()
+                ПрочестьДвоичнуюЧасть()
             End If
         Catch ex As Exception
             ThisReplay.FileOnHdd.ThisIsReplay = False
@@ -94,7 +95,8 @@ Public Module Mod_MyReplays
 
             ThisReplay.BinaryPart.SourceDataBlock = байты.Skip(позиция).ToArray()
             ThisReplay.BinaryPart.NotExist = ThisReplay.BinaryPart.SourceDataBlock.Length = 0
-            ThisReplay.BinaryPart.IsProcessed = True
+            ' A tail is processed by ПрочестьДвоичнуюЧасть (when read for the main window).
+            ThisReplay.BinaryPart.IsProcessed = ThisReplay.BinaryPart.NotExist
         End With
         Return True
     End Function
