@@ -16,6 +16,8 @@ Public Module ПомощникТестов
         Directory.CreateDirectory(ПапкаКонтента)
         If Not File.Exists(Path.Combine(ПапкаКонтента, "content.pkg")) Then File.WriteAllBytes(Path.Combine(ПапкаКонтента, "content.pkg"), {})
         GlobalPref.Initialize()
+        ' The column names of the WN8 table, which the program reads in at its start.
+        If ПолучитьИндекс_wn8_заголовка_ПоТипу("expDamage") = -1 Then УстановитьТипыЗначений()
     End Sub
 
     ''' <summary>Errors that reached the window thread's message loop.</summary>
