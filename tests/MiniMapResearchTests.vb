@@ -34,17 +34,6 @@ Public Class MiniMapResearchTests
         Return New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)
     End Function
 
-    ''' <summary>
-    ''' Every marker placement ends in the WMI check for a running game client
-    ''' (ЛюбойКлиентWotЗапущен), which Mono does not implement; it throws after the label is set.
-    ''' </summary>
-    Private Shared Sub БезWmi(действие As Action)
-        Try
-            действие()
-        Catch ex As NotImplementedException When ex.StackTrace.Contains("System.Management")
-        End Try
-    End Sub
-
     Private Shared Sub ОбрезатьПоКарте(ф As frm_DEV_MiniMapResearch)
         ф.Btn_LeftTop_Select.PerformClick()
         ф.КликПоКартинке_иРедактировать(Клик(100, 100))
@@ -112,9 +101,9 @@ Public Class MiniMapResearchTests
                              Dim надпись = ф.Controls.Find("Lbl_" & метка.Key.Replace("neutral", "neutal"), True).Single
                              кнопка.PerformClick()
                              Dim x = 20 + н * 15, y = 880 - н * 14
-                             БезWmi(Sub() ф.КликПоКартинке_иРедактировать(Клик(x, y)))
+                             ф.КликПоКартинке_иРедактировать(Клик(x, y))
                              Assert.Equal(метка.Value & "-" & x & "-" & y, надпись.Text)
-                             БезWmi(Sub() ф.Button_ЗавершитьКорректировку.PerformClick())
+                             ф.Button_ЗавершитьКорректировку.PerformClick()
                              н += 1
                          Next
                          ' A second press disarms the button and clears its label; the next click places nothing.

@@ -171,8 +171,11 @@ Public Module Mod_MyReplays
         With ThisReplay.ClientVersion
             .FromExe = Значение(старт, "clientVersionFromExe")
             .FromXml = Значение(старт, "clientVersionFromXml")
-            .Basic = If(.FromXml <> "", .FromXml, .FromExe)
-            .TwoDots = .Basic
+            ' Basic is the version as the client's version.xml writes it ("v.1.14.0.5 #123"), which
+            ' playback compares: the replay's text without the game's name before it.
+            Dim изXml As String = Text.RegularExpressions.Regex.Match(.FromXml, "\d.*").Value
+            .Basic = If(изXml <> "", "v." & изXml, .FromExe)
+            .TwoDots = .BasicNoBuild
             .ForPlay = клиент.ОбрезатьНольСправаНомераВерсии(.BasicNoBuild)
             .LongDigits = клиент.ВычислитьLongВерсииКлиента(.BasicNoBuild)
             .ForTankIcon = ДанныеWot.ВычислитьВерсиюДляИконкиТанка(.ForPlay)

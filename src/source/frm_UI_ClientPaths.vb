@@ -290,12 +290,14 @@ Public Class frm_UI_ClientPaths
                         End If
                     End If
                 Next
-                ' Any existing folder searched for subfolders ends up white on black, whether or
-                ' not children were found.
-                With newroot
-                    .BackColor = Color.White
-                    .ForeColor = Color.Black
-                End With
+                ' A folder holding clients turns black on white; one without any stays white on
+                ' red, as the colour legend shows.
+                If newroot.Nodes.Count > 0 Then
+                    With newroot
+                        .BackColor = Color.White
+                        .ForeColor = Color.Black
+                    End With
+                End If
 
                 ' Rows handled by the GoTo branch never get here, so the collapse box only shows
                 ' when some row was searched for subfolders.
@@ -318,7 +320,8 @@ to_root_add:
     Public Function КоличествоСлешей(путь As String) As Integer
         Dim result As Integer = 0
         For i As Integer = 0 To путь.Length - 1
-            If путь(i) = "\" Then
+            ' "/" separates folders too: in a folder given on Linux ("/home/u/Games" & "\client").
+            If путь(i) = "\" OrElse путь(i) = "/" Then
                 result += 1
             End If
         Next
@@ -327,6 +330,9 @@ to_root_add:
 
 
     Private Sub DataGridView1_RowsRemoved(sender As Object, e As DataGridViewRowsRemovedEventArgs) Handles DataGridView1.RowsRemoved
+        ' Mono reports clearing the empty grid on Load as 0 rows removed (Windows Forms raises
+        ' nothing); saving then would empty the paths file before it is read.
+        If e.RowCount = 0 Then Exit Sub
         CохранитьПутивФайл()
         ПостроитьДрево()
     End Sub

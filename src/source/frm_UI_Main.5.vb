@@ -708,20 +708,18 @@ Partial Public Class frm_UI_Main
 
         Else
 
-            ' Reads the client type from the path in its original case, before it is lowercased
-            ' below.
             Dim enumer = клиентИгры.ВычислитьТипКлиентаПоЕхе(клиент)
             preferencesXml.ОбработатьПриЗапускеВоспроизведения(enumer)
 
-            клиент = LCase(клиент)
-
+            ' The path keeps its case (a case-sensitive file system needs it); the exe name is
+            ' replaced whatever its case.
             Select Case pref_принудительноВоспроизводить32х
                 Case False
-                    Dim file_64 = Replace(клиент, "worldoftanks.exe", "win64\worldoftanks.exe")
+                    Dim file_64 = Replace(клиент, "worldoftanks.exe", "win64\worldoftanks.exe", Compare:=CompareMethod.Text)
                     If IO.File.Exists(file_64) Then клиент = file_64
 
                 Case True
-                    Dim file_32 = Replace(клиент, "worldoftanks.exe", "win32\worldoftanks.exe")
+                    Dim file_32 = Replace(клиент, "worldoftanks.exe", "win32\worldoftanks.exe", Compare:=CompareMethod.Text)
                     If IO.File.Exists(file_32) Then клиент = file_32
 
             End Select
