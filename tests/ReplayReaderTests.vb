@@ -28,7 +28,6 @@ Public Class ReplayReaderTests
             Assert.Equal("Карелия", .Arena.MapPrefs.РусскоеИмяКарты)
             Assert.Equal("«Воин»", .RollResult.АчивкиНаЛенте("79").NameRussian)
             Assert.Equal("Турнирное золото", .Arena.Gamers("11").Badge.Prefs("0").Название)
-            Assert.True(.UI_Prefs.PopUpEconomicsReady)
         End With
     End Sub
 

@@ -28,21 +28,21 @@ Partial Class Frm_UI_PopUp_MapInfo
         '
         'Label1
         '
-        Me.Label1.AutoSize = True
+        Me.Label1.AutoSize = False
         Me.Label1.BackColor = System.Drawing.Color.Transparent
         Me.Label1.Font = New System.Drawing.Font("Cuprum", 11.0!)
         Me.Label1.ForeColor = System.Drawing.Color.FromArgb(CType(CType(140, Byte), Integer), CType(CType(140, Byte), Integer), CType(CType(122, Byte), Integer))
         Me.Label1.Location = New System.Drawing.Point(11, 36)
         Me.Label1.MaximumSize = New System.Drawing.Size(280, 255)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(46, 17)
+        Me.Label1.Size = New System.Drawing.Size(280, 255)
         Me.Label1.TabIndex = 0
         Me.Label1.Text = "Label1"
         '
         'Frm_UI_PopUp_MapInfo
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(25, Byte), Integer), CType(CType(23, Byte), Integer), CType(CType(17, Byte), Integer))
         Me.ClientSize = New System.Drawing.Size(300, 300)
         Me.Controls.Add(Me.Label1)

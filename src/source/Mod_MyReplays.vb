@@ -57,9 +57,6 @@ Public Module Mod_MyReplays
             ThisReplay.FileOnHdd.ThisIsReplay = True
 
             If режим = GlobalPref.ReadModes.ForRename Then ЗаполнитьИменаДляСортировки()
-            If режим = GlobalPref.ReadModes.ForUI Then
-                ThisReplay.UI_Prefs.PopUpEconomics = New Cls_РисованиеИнтерфейса().ЭкономикуОпыт()
-            End If
         Catch ex As Exception
             ThisReplay.FileOnHdd.ThisIsReplay = False
         End Try

@@ -562,6 +562,9 @@ Partial Public Class frm_UI_Main
         ' part processed.
         PictureBox_Миникарта.Image = New Bitmap(100, 100)
         PictureBox_EconomicsCatcher.Image = нарисовать.Блок_СеребраОпыта_СлеваОтМиникарты()
+        ' The credits block's pop-up, drawn here on the window thread like the rest and not by the
+        ' read worker: GDI+ objects such as the shared fonts are not for two threads at once.
+        ThisReplay.UI_Prefs.PopUpEconomics = нарисовать.ЭкономикуОпыт()
     End Sub
 
     Public Sub Наложить_5_БоевуюЭффективность()

@@ -15,6 +15,10 @@ Public Class frm_UI_PopUp_AchieveDescription
     End Sub
 
     Private Sub Label_TextChanged(sender As Object, e As EventArgs) Handles Label1.TextChanged, Label2.TextChanged
+        ' The label is measured here, wrapped at its width limit: an AutoSize label takes its new
+        ' size only after TextChanged, and Mono's AutoSize does not wrap.
+        Dim метка As Label = CType(sender, Label)
+        метка.Size = метка.GetPreferredSize(New Size(метка.MaximumSize.Width, 0))
         ClientSize = New Size(Math.Max(Label1.Right, Label2.Right) + 20,
                               Math.Max(Label1.Bottom, PictureBox1.Bottom) + 4)
         Invalidate()
