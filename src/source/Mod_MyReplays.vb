@@ -62,10 +62,7 @@ Public Module Mod_MyReplays
                 ThisReplay.CommonInfo.Неизвестные_typeCompDescr = String.Join(vbCrLf, ThisReplay.Matrix.CollectionOf_typeCompDescr.
                     Where(Function(п) ДанныеWot.Получить_typeCompDescr_по_коду_vehicleType(п.Value) <> п.Key).Select(Function(п) п.Key & vbTab & п.Value))
             End If
-            If режим = GlobalPref.ReadModes.ForUI Then
-                ThisReplay.UI_Prefs.PopUpEconomics = New Cls_РисованиеИнтерфейса().ЭкономикуОпыт()
-                ПрочестьДвоичнуюЧасть()
-            End If
+            If режим = GlobalPref.ReadModes.ForUI Then ПрочестьДвоичнуюЧасть()
         Catch ex As Exception
             ThisReplay.FileOnHdd.ThisIsReplay = False
         End Try
