@@ -743,9 +743,11 @@ Public Class Frm_UI_SortingPrefs_2021
             ' Both hashes are computed and compared. A hash of three characters or fewer never
             ' counts as a match, so the source is never sent to the recycle bin on such a result.
             If Len(mdOT) > 3 And mdOT = mdК Then
-                My.Computer.FileSystem.DeleteFile(какой, UIOption.OnlyErrorDialogs, RecycleOption.SendToRecycleBin)
+                ' FileIO.FileSystem is what My.Computer.FileSystem hands the call on to. Mono's
+                ' My.Computer.FileSystem.DeleteFile calls DeleteDirectory instead and throws.
+                FileIO.FileSystem.DeleteFile(какой, UIOption.OnlyErrorDialogs, RecycleOption.SendToRecycleBin)
                 If File.Exists(какой & ".weblink") Then
-                    My.Computer.FileSystem.DeleteFile(какой & ".weblink", UIOption.OnlyErrorDialogs, RecycleOption.SendToRecycleBin)
+                    FileIO.FileSystem.DeleteFile(какой & ".weblink", UIOption.OnlyErrorDialogs, RecycleOption.SendToRecycleBin)
                 End If
                 удаленоДублей += 1
 
@@ -832,7 +834,8 @@ Public Class Frm_UI_SortingPrefs_2021
                 If ПереместитьРеплей(replayPath, umlautSewer2) Then f_1 += 1
 
 
-            ElseIf replayPath <> umlautSewer Then
+            ' The target is joined with "\", the listed path with the system's separator.
+            ElseIf replayPath <> umlautSewer.Replace("\", Path.DirectorySeparatorChar) Then
                 ПереместитьРеплей(replayPath, umlautSewer)
             Else
                 ' The target equals the current path, so the file stays where it is.
