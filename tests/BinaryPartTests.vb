@@ -11,7 +11,7 @@ Public Class BinaryPartTests
     End Function
 
     ''' <summary>Position packet: battleId, 4 bytes, X, Z (height), Y.</summary>
-    Private Shared Function Позиция(battleId As Integer, x As Single, y As Single) As Byte()
+    Friend Shared Function Позиция(battleId As Integer, x As Single, y As Single) As Byte()
         Return Пакет(10, 1.5F, BitConverter.GetBytes(battleId).Concat(New Byte(3) {}).Concat(BitConverter.GetBytes(x)).
                      Concat(BitConverter.GetBytes(12.5F)).Concat(BitConverter.GetBytes(y)).ToArray())
     End Function
@@ -29,7 +29,7 @@ Public Class BinaryPartTests
     End Function
 
     ''' <summary>The tail as the game writes it: two Int32 values, then the stream zlib-compressed and Blowfish-encrypted.</summary>
-    Private Shared Function Хвост(поток As Byte()) As Byte()
+    Friend Shared Function Хвост(поток As Byte()) As Byte()
         Dim сжатый As New MemoryStream
         Using z As New Org.BouncyCastle.Utilities.Zlib.ZOutputStream(сжатый, 9)
             z.Write(поток, 0, поток.Length)

@@ -498,7 +498,7 @@ Public Class Cls_Draw_Routes
 
     ''' <summary>
     ''' This uses the size fields set by the calling method and draws nothing for a player who is
-    ''' alive.
+    ''' alive or has no recorded route.
     ''' </summary>
     Private Sub НарисоватьМестоУничтоженияУчастникаБоя(battle_id As String, ByRef изображение As Graphics, картинкаМеста As Bitmap)
 
@@ -506,6 +506,7 @@ Public Class Cls_Draw_Routes
         If alive_flag = "1" Or alive_flag = "true" Then isAlive = True
         ' если танк жив, не рисуем череп
         If isAlive Then Return
+        If Not ThisReplay.BinaryPart.MovingCoordinates.ContainsKey(battle_id) Then Return
         ' находим последние координаты хозяина танка
         Dim lisa As List(Of String) = ThisReplay.BinaryPart.MovingCoordinates(battle_id)
 

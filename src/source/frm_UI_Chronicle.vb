@@ -50,6 +50,7 @@ Public Class frm_UI_Chronicle
 
 
         АктивироватьКнопкуЗакрытия()
+        АктивироватьКнопкуМинимизации()
         ПостроитьЛиниюВремени()
 
     End Sub
@@ -530,6 +531,8 @@ Public Class frm_UI_Chronicle
 
     Public Sub ПостроитьЛиниюВремени()
         PictureBox_Routes.BackgroundImage = New Bitmap(10, 10)
+        ' The team-killer rows take their side from Myteam.
+        Myteam = ThisReplay.Author.Team
 
         Dim ТекущаяДата As String = ThisReplay.Arena.RollDate.ДатаВремяWG_2
         Dim ВидБоя As String = ThisReplay.Arena.RollPrefs.ВидБоя
@@ -804,6 +807,9 @@ Public Class frm_UI_Chronicle
 
             ОтступВерхЗаголовка += 31
         Next
+        ' The frame and the result block go under the last row. With no kills that is the row
+        ' above the first, so the frame closes under the headers and the block follows the battle end.
+        If YY.Count = 0 Then YY.Add(ОтступВерхЗаголовка - 31)
 
         If Рисовать.Рамку = True Then
 
