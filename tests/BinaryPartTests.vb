@@ -16,7 +16,7 @@ Public Class BinaryPartTests
                      Concat(BitConverter.GetBytes(12.5F)).Concat(BitConverter.GetBytes(y)).ToArray())
     End Function
 
-    Private Shared Function Поток(Optional отрезать As Integer = 0) As Byte()
+    Friend Shared Function Поток(Optional отрезать As Integer = 0) As Byte()
         Dim пакеты As New List(Of Byte())
         For i = 0 To 39
             пакеты.Add(Позиция(11, -400 + 20 * i, -200 + 10 * i))
@@ -29,7 +29,7 @@ Public Class BinaryPartTests
     End Function
 
     ''' <summary>The tail as the game writes it: two Int32 values, then the stream zlib-compressed and Blowfish-encrypted.</summary>
-    Private Shared Function Хвост(поток As Byte()) As Byte()
+    Friend Shared Function Хвост(поток As Byte()) As Byte()
         Dim сжатый As New MemoryStream
         Using z As New Org.BouncyCastle.Utilities.Zlib.ZOutputStream(сжатый, 9)
             z.Write(поток, 0, поток.Length)
@@ -49,7 +49,7 @@ Public Class BinaryPartTests
         Return BitConverter.GetBytes(поток.Length).Concat(BitConverter.GetBytes(сжатый.ToArray().Length)).Concat(шифр).ToArray()
     End Function
 
-    Private Shared Function Реплей(хвост As Byte()) As String
+    Friend Shared Function Реплей(хвост As Byte()) As String
         Dim путь As String = Path.Combine(НоваяПапкаРеплеев(), "20200506_1200_ussr-R04_T-34_01_karelia.wotreplay")
         ЗаписатьРеплей(путь, {Старт(), Итоги()}, хвост)
         Return путь

@@ -115,8 +115,9 @@ Partial Public Class frm_DEV_PacketsAnalyzer
         ''' </summary>
         Private Shared pictH As Integer = 1010
         Private Shared pictW As Integer = 650
-        Private Shared BackMap As Bitmap
-        Private Shared FrontMap As Bitmap
+        ' Blank as Reset leaves them: the first packet is highlighted before the painter's first pass.
+        Private Shared BackMap As New Bitmap(1, 1)
+        Private Shared FrontMap As New Bitmap(1, 1)
         Private Shared BackMapDone As Boolean
         Private Shared FrontMapDone As Boolean
         Private Shared BackMapShowed As Boolean

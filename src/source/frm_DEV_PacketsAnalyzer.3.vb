@@ -10,6 +10,8 @@ Partial Public Class frm_DEV_PacketsAnalyzer
         Dim ThisBattleID As String = ThisReplay.Author.BattleId
         Dim ник_автора_реплея_найден As Boolean = False
         ТекущийБольшойПакет = -1
+        BigPackets.Clear()
+        BigPacketsLen.Clear()
 
         For i As Integer = 0 To MyPackets.Count - 1
             Dim bytes() As Byte = MyPackets(i)
