@@ -151,11 +151,11 @@ Public Class Cls_WR_StatisticsCalculator
                 End Try
             End Using
         End If
-        ' China accounts get no web request. They go straight into Аккаунты with Region "CHINA".
-        ' ПолучитьИВычислитьСтатистику has no link for that region and exits for them.
+        ' China accounts get no web request. They go straight into Аккаунты with Region "CHINA",
+        ' ready with no statistics: the API has no link for that region.
         If аккаунты_china.Count > 0 Then
             For Each АккаунтИгрокаИзКитая As String In аккаунты_china
-                Dim НовыйАккаунт As New СтатистикаАккаунта() With {.Region = "CHINA", .WGID = АккаунтИгрокаИзКитая}
+                Dim НовыйАккаунт As New СтатистикаАккаунта() With {.Region = "CHINA", .WGID = АккаунтИгрокаИзКитая, .Готова = True}
                 Аккаунты.Add(АккаунтИгрокаИзКитая, НовыйАккаунт)
             Next
         End If
@@ -182,6 +182,13 @@ Public Class Cls_WR_StatisticsCalculator
                 результатыИгрока.Статистика = распаршенныйДжейсон.Словари("data").Словари(id_игрока).Словари("statistics").Словари("all").Кортежи
 
                 КешРезультатовИгроков.Add(id_игрока, результатыИгрока)
+            Next
+            ' An id whose value is null has no account. It is ready with no statistics, as a null
+            ' from tanks/stats makes it.
+            For Each id_игрока As String In распаршенныйДжейсон.Словари("data").Кортежи.Keys
+                If распаршенныйДжейсон.Словари("data").Кортежи(id_игрока) = "null" AndAlso Not Аккаунты.ContainsKey(id_игрока) Then
+                    Аккаунты.Add(id_игрока, New СтатистикаАккаунта() With {.Region = UCase(регион), .WGID = id_игрока, .Готова = True})
+                End If
             Next
         End If
     End Sub
@@ -232,10 +239,10 @@ Public Class Cls_WR_StatisticsCalculator
         Dim ДжейсонПарсер As New Cls_JsonParserQUASAREN
         Dim распаршенныйДжейсон = ДжейсонПарсер.ParseJsonString(string_результаты)
         If распаршенныйДжейсон.Словари.ContainsKey("data") Then
-            ' An id under data that holds an object list means the account has vehicle records. An
-            ' id whose value is the literal null means no such account; it is marked ready with no
-            ' statistics filled in.
-            If распаршенныйДжейсон.Словари("data").ПеречисленияОбъектов.ContainsKey(WGID) Then
+            ' An id under data that holds a list means the account exists (an empty list: it has no
+            ' vehicle records). An id whose value is the literal null means no such account; it is
+            ' marked ready with no statistics filled in.
+            If распаршенныйДжейсон.Словари("data").ПеречисленияОбъектов.ContainsKey(WGID) OrElse распаршенныйДжейсон.Словари("data").ПеречисленияПростые.ContainsKey(WGID) Then
                 Аккаунты(WGID).АккаунтСуществует = True
             ElseIf распаршенныйДжейсон.Словари("data").Кортежи.ContainsKey(WGID) Then
                 If распаршенныйДжейсон.Словари("data").Кортежи(WGID) = "null" Then
@@ -343,6 +350,10 @@ Public Class Cls_WR_StatisticsCalculator
             Аккаунты(WGID).Win = totalWins
             Аккаунты(WGID).WinPercent = Math.Round((totalWins / totalBattleCount) * 100, 1)
             Аккаунты(WGID).Готова = True
+        Else
+            ' No answer for the account (a failed request): the account has left the result cache
+            ' and is never asked for again, so it is ready with no statistics.
+            Аккаунты(WGID).Готова = True
         End If
     End Sub
     Private Sub Завершение()
@@ -371,8 +382,6 @@ Public Class Cls_WR_StatisticsCalculator
 
             'получаем все значения средних показателей
             Dim AverageDamageDone = damage_dealt / battles
-            ' Double division by zero gives Infinity or NaN, not an exception, so the Catch does
-            ' not handle zero battles.
             Dim AverageFrags = frags / battles
             Dim AverageSpotted = spotted / battles
             Dim AverageCapturePoints = capture_points / battles
@@ -385,6 +394,9 @@ Public Class Cls_WR_StatisticsCalculator
                           AverageSpotted * 150 +
                           (Math.Log(AverageCapturePoints + 1) / Math.Log(1.732) * 150) +
                           AverageDroppedCapturePoints * 150)
+            ' Double division by zero (zero battles) gives NaN or Infinity, not an exception, and
+            ' neither converts to the Integer the callers keep.
+            If Double.IsNaN(E_F_F) OrElse Double.IsInfinity(E_F_F) Then Return 0
             Return E_F_F
         Catch ex As Exception
             Return 0
@@ -397,7 +409,6 @@ Public Class Cls_WR_StatisticsCalculator
         'ВН8 = 980*rDAMAGE + 210*rDAMAGE*rFRAG + 155*rFRAG*rSPOT + 75*rDEF*rFRAG + 145*MIN(1.8,rWIN)
 
         Try
-            ' A zero expected sum gives Infinity or NaN in the ratio rather than an exception.
             Dim rDAMAGE = damage_dealt_SUMM / expDmg_SUMM, rSPOT = spotted_SUMM / expSpot_SUMM, rFRAG = frags_SUMM / expFrag_SUMM,
                 rDEF = dropped_capture_points_SUMM / expDef_SUMM, rWIN = wins_SUMM / expWinRate_SUMM
 
@@ -414,6 +425,9 @@ Public Class Cls_WR_StatisticsCalculator
             Dim WN8 = 980 * rDAMAGEc + 210 * rDAMAGEc * rFRAGc + 155 * rFRAGc * rSPOTc + 75 * rDEFc * rFRAGc +
                       145 * Math.Min(1.8, rWINc)
 
+            ' A zero expected sum (no vehicle in the WN8 table) gives NaN or Infinity in the ratio
+            ' rather than an exception.
+            If Double.IsNaN(WN8) OrElse Double.IsInfinity(WN8) Then Return 0
             Return WN8
         Catch ex As Exception
             Return 0

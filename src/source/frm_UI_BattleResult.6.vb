@@ -308,8 +308,8 @@ Partial Public Class frm_UI_BattleResult
     End Sub
 
     ''' <summary>
-    ''' The timer stops once the account is Готова. If the account is not yet in Аккаунты, the timer
-    ''' keeps running and the stats panel stays visible unchanged.
+    ''' The timer stops once the account is Готова. Until then, also while the account is not yet in
+    ''' Аккаунты, the timer keeps running and the waiting dots stand in for the stats panel.
     ''' </summary>
     Public Sub ПоказатьСтатистикуИгрока()
 
@@ -364,6 +364,8 @@ Partial Public Class frm_UI_BattleResult
             Else
                 getStata = True
             End If
+        Else
+            getStata = True
         End If
         If getStata Then
             Stata_1.Visible = False

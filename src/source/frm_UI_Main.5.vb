@@ -354,6 +354,8 @@ Partial Public Class frm_UI_Main
             End If
 
             Наложить_2_картинки_бойцов(True)
+            ' The hover pop-up over the author's and squad's pictures shows their statistics.
+            Запустить_ПолучениеРезультатовИгрокаДляАвтораИСовзводных()
 
             Наложить_4_миникарту()
 
