@@ -286,6 +286,15 @@ Public Module Mod_MyReplays
             Dim клан As String = If(игрок.Tags.ContainsKey("clanAbbrev"), игрок.Tags("clanAbbrev"), "")
             игрок.ПолныйНик = имя & If(клан <> "", "[" & клан & "]", "")
             игрок.НикДляКттс = имя
+            ' The player's pages. The kttc.ru link (the old window's, for the ru cluster) gets the
+            ' current nick added by the result window; the WG profile lies on the cluster's own
+            ' site, named as the statistics API names its hosts (na is .com).
+            Dim сайтWG As String = КластерДляСтатистики(ThisReplay.Arena.ServerPrefs.ServerCluster)
+            If сайтWG = "na" Then сайтWG = "com"
+            If сайтWG = "ru" Then игрок.WebResourses.Ktts = "http://kttc.ru/wot/ru/user/"
+            If игрок.WG_ID <> "" AndAlso сайтWG <> "" AndAlso сайтWG <> "china" Then
+                игрок.WebResourses.WorldOfTanks = "https://worldoftanks." & сайтWG & "/community/accounts/" & игрок.WG_ID & "-" & имя & "/"
+            End If
             If имя <> "" Then ThisReplay.Matrix.Nickname_BattleId(имя) = игрок.BattleID
 
             номерВКоманде(игрок.Team) = If(номерВКоманде.ContainsKey(игрок.Team), номерВКоманде(игрок.Team), 0) + 1

@@ -240,6 +240,9 @@ Partial Public Class frm_UI_BattleResult
         'Показываем статистику
 
         Timer_СтатистикиВсехИгроков.Start()
+
+        ' A reload for another replay (the first load is followed by Shown) selects its player.
+        If loadComplete Then ВыбранДругойИгрок(выбранныйВТаблице_BattleID)
     End Sub
 
 End Class
