@@ -102,10 +102,15 @@ Public Class DevToolsTests
                              флажок.Checked = False
                          Next
                          поиск.CheckBox8.Checked = True
-                         поиск.Button1.PerformClick()
+                         ' Paused before the start, it stops at the first replay. The start button asks
+                         ' for a resume point from its worker thread, a dialog that Mono's Windows Forms
+                         ' can deadlock on; the search is started as the rescan starts it, with no prompt.
                          поиск.ПриостановитьПоискКнопкой()
+                         Dim флаги = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                         поиск.GetType().GetProperty("ГдеИскать", флаги).SetValue(поиск, папка)
+                         поиск.GetType().GetProperty("КудаСкладывать", флаги).SetValue(поиск, цель)
+                         поиск.ЗапуститьПоиск()
                      End Sub)
-        Assert.Equal("Продолжить с прошлого места", ЗакрытьДиалог())
         ' Paused after its first read: nothing is written until "Далее".
         Assert.True(ЖдатьНаФорме(поиск, Function() поиск.Button_Pause.Enabled AndAlso поиск.BackColor = Color.MistyRose))
         Thread.Sleep(500)

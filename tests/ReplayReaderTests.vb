@@ -73,7 +73,8 @@ Public Class ReplayReaderTests
         Dim путь As String = Path.Combine(папка, "rules.wotreplay")
 
         ' A server in no cluster list: read all the same, with no accounts to ask statistics for.
-        ЗаписатьРеплей(путь, {Старт(сервер:="XX9"), Итоги(победитель:=0)})
+        ' The author's second vehicle (the enemy's type) is not named by the start block's first one.
+        ЗаписатьРеплей(путь, {Старт(сервер:="XX9"), Итоги(победитель:=0).Replace("[79, 83]}]", "[79, 83]}, {""typeCompDescr"": 5457}]")})
         ПрочестьФайлКакРеплей(путь, GlobalPref.ReadModes.ForUI)
         Assert.True(ThisReplay.FileOnHdd.ThisIsReplay)
         Assert.Equal("неизвестн", ThisReplay.Arena.ServerPrefs.ServerCluster)
@@ -81,6 +82,8 @@ Public Class ReplayReaderTests
         Assert.Equal("НИЧЬЯ", ThisReplay.RollResult.TeamsResult("1").РезультатБоя)
         ' killerID 0 names no killer.
         Assert.Empty(ThisReplay.Arena.Gamers("12").Result.УбившиеЭтогоИгрока)
+        Assert.Equal(2, ThisReplay.Arena.Gamers("11").Vehicles.Count)
+        Assert.Equal("uk-GB21_Cromwell", ThisReplay.Matrix.CollectionOf_typeCompDescr("5457"))
 
         ' A block count the file does not hold, and no signature.
         File.WriteAllBytes(путь, File.ReadAllBytes(путь).Take(40).ToArray())

@@ -5,6 +5,9 @@ Public Class StartTests
     <Fact>
     Public Sub ГлавноеОкноОткрываетсяЧерезЗапускПрограммы()
         ОшибкиОкон.Clear()
+        ' No replay left for reopening by an earlier update.
+        ПодготовитьПапкуКонтента()
+        File.Delete(GlobalPref.ФайлПутиРеплеяДляПереоткрытия)
         Dim окно As frm_UI_Main = ЗапуститьПрограмму()
 
         ' With its picture pack in place the window takes drops at once; the update check runs on.

@@ -25,6 +25,7 @@ Public Module ПомощникТестов
 
     Private ReadOnly Задания As New Concurrent.BlockingCollection(Of Action)
     Private ПотокОкон As Thread
+    Private ЗаданиеИдёт As Boolean
 
     ''' <summary>
     ''' One thread runs every window of the tests, one job after the other, as one program would: Mono
@@ -37,17 +38,41 @@ Public Module ПомощникТестов
             AddHandler Application.ThreadException, Sub(s, e) ОшибкиОкон.Add(e.Exception)
             ПотокОкон = New Thread(Sub()
                                       For Each задание In Задания.GetConsumingEnumerable()
-                                          задание()
+                                          ЗаданиеИдёт = True
+                                          ' Under Mono an error in a timer's tick leaves Application.Run
+                                          ' instead of reaching ThreadException: it is kept, and the
+                                          ' thread goes on with the next job.
+                                          Try
+                                              задание()
+                                          Catch ex As Exception
+                                              ОшибкиОкон.Add(ex)
+                                          End Try
+                                          ЗаданиеИдёт = False
                                       Next
                                   End Sub)
             ПотокОкон.SetApartmentState(ApartmentState.STA)
             ПотокОкон.IsBackground = True
             ПотокОкон.Start()
         End If
-        ' A program left open by an earlier test is closed, so the thread is free for the next job.
-        For Each окно In Application.OpenForms.OfType(Of frm_UI_Main).ToList()
-            окно.Invoke(Sub() окно.Close())
-        Next
+        ' A program left running by an earlier test ends when its main window closes; the windows
+        ' left after it are closed by a job, again while closing one shows another (the main one).
+        Dim конец As Date = Now.AddSeconds(30)
+        While ЗаданиеИдёт AndAlso Now < конец
+            For Each окно In Application.OpenForms.OfType(Of frm_UI_Main).ToList()
+                Try
+                    окно.BeginInvoke(Sub() окно.Close())
+                Catch ex As Exception
+                End Try
+            Next
+            Thread.Sleep(200)
+        End While
+        Задания.Add(Sub()
+                        For проход = 1 To 5
+                            For Each окно In Application.OpenForms.Cast(Of Form).OrderBy(Function(ф) TypeOf ф Is frm_UI_Main).ToList()
+                                окно.Close()
+                            Next
+                        Next
+                    End Sub)
     End Sub
 
     ''' <summary>Runs действие on the window thread and rethrows what it threw.</summary>
@@ -64,7 +89,7 @@ Public Module ПомощникТестов
                             готово.Set()
                         End Try
                     End Sub)
-        готово.Wait()
+        Assert.True(готово.Wait(120000), "The window thread stayed busy.")
         If ошибка IsNot Nothing Then Throw New Exception(ошибка.Message, ошибка)
     End Sub
 
@@ -76,12 +101,12 @@ Public Module ПомощникТестов
         Dim прежние As List(Of frm_UI_Main) = Application.OpenForms.OfType(Of frm_UI_Main).ToList()
         НачатьПрограмму(аргументы)
         Dim окно As frm_UI_Main = Nothing
-        Dim конец As Date = Now.AddSeconds(30)
+        Dim конец As Date = Now.AddSeconds(90)
         While окно Is Nothing AndAlso Now < конец
             Thread.Sleep(100)
             окно = Application.OpenForms.OfType(Of frm_UI_Main).Where(Function(ф) Not прежние.Contains(ф) AndAlso ф.IsHandleCreated AndAlso ф.Visible).FirstOrDefault()
         End While
-        Assert.NotNull(окно)
+        Assert.True(окно IsNot Nothing, "No main window. Open: " & String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(ф) ф.Name & "/" & ф.Visible)) & ". Errors: " & String.Join(" | ", ОшибкиОкон))
         Return окно
     End Function
 

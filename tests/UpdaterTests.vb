@@ -46,6 +46,7 @@ Public Class UpdaterTests
         Dim проверкаИдёт As Boolean = ГлобальныеПеременныеАвтоОбновления.идетПроверкаОбновлений
         ГлобальныеПеременныеАвтоОбновления.идетПроверкаОбновлений = True
         Dim тексты As New List(Of String)
+        Dim отвеченные As New List(Of Form)
         ОшибкиОкон.Clear()
         Dim кончилась As ManualResetEventSlim = НачатьПрограмму()
         Dim конец As Date = Now.AddSeconds(60)
@@ -53,7 +54,9 @@ Public Class UpdaterTests
             For Each окно As Form In Application.OpenForms.OfType(Of Form).ToList()
                 ' Mono's message box keeps its text in this field.
                 Dim текст = окно.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                If текст IsNot Nothing AndAlso окно.Visible Then
+                ' A box answered stays open for a moment; it is read once.
+                If текст IsNot Nothing AndAlso окно.Visible AndAlso Not отвеченные.Contains(окно) Then
+                    отвеченные.Add(окно)
                     тексты.Add(CStr(текст.GetValue(окно)))
                     окно.Invoke(Sub() окно.DialogResult = If(тексты.Last().StartsWith("Обновление успешно"), DialogResult.OK, ответ))
                 ElseIf TypeOf окно Is frm_UI_Main AndAlso Not ГлобальныеПеременныеАвтоОбновления.идетПроверкаОбновлений Then

@@ -258,8 +258,10 @@ Public Module Mod_MyReplays
             игрок.ЭтоНаблюдатель = игрок.VehicleType = "ussr-Observer"
             For Each машина In игрок.Vehicles.Values
                 Dim tcd As String = If(машина.Tags.ContainsKey("typeCompDescr"), машина.Tags("typeCompDescr"), "")
-                If tcd <> "" AndAlso игрок.TypeCompDescr = "" Then игрок.TypeCompDescr = tcd
-                If tcd <> "" AndAlso игрок.VehicleType <> "" AndAlso Not ThisReplay.Matrix.CollectionOf_typeCompDescr.ContainsKey(tcd) Then
+                ' The start block names only the vehicle the player started in, the first one.
+                If tcd = "" OrElse игрок.TypeCompDescr <> "" Then Continue For
+                игрок.TypeCompDescr = tcd
+                If игрок.VehicleType <> "" AndAlso Not ThisReplay.Matrix.CollectionOf_typeCompDescr.ContainsKey(tcd) Then
                     ThisReplay.Matrix.CollectionOf_typeCompDescr.Add(tcd, игрок.VehicleType)
                 End If
             Next
