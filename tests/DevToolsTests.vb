@@ -6,25 +6,6 @@ Imports System.Threading
 ''' </summary>
 Public Class DevToolsTests
 
-    ''' <summary>
-    ''' Waits for the next message box or input box (modal, so a user answers it), closes it as its
-    ''' close box does and returns its text; an input box closed so gives "".
-    ''' </summary>
-    Private Shared Function ЗакрытьДиалог() As String
-        Dim конец As Date = Now.AddSeconds(30)
-        While Now < конец
-            For Each окно In Application.OpenForms.Cast(Of Form).ToList()
-                Dim текст As Reflection.FieldInfo = окно.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                If текст IsNot Nothing OrElse окно.GetType() Is GetType(Form) Then
-                    окно.Invoke(Sub() окно.Close())
-                    Return If(текст Is Nothing, окно.Text, CStr(текст.GetValue(окно)))
-                End If
-            Next
-            Thread.Sleep(100)
-        End While
-        Throw New TimeoutException()
-    End Function
-
     Private Shared Function ОткрытьЧерезМеню(Of T As Form)(окно As frm_UI_Main, пункт As ToolStripMenuItem) As T
         Return НаФорме(окно, Function()
                                  пункт.PerformClick()

@@ -10,20 +10,6 @@ Public Class PreferencesTests
 
     Private Const Ключ As String = "Software\Classes\.wotreplay\shell"
 
-    ''' <summary>Starts the program as a user does; кончилась is set when it has ended.</summary>
-    Private Shared Function ЗапуститьПрограммуДо(ByRef кончилась As ManualResetEventSlim) As frm_UI_Main
-        Dim прежние As List(Of frm_UI_Main) = Application.OpenForms.OfType(Of frm_UI_Main).ToList()
-        кончилась = НачатьПрограмму()
-        Dim конец As Date = Now.AddSeconds(40)
-        Dim окно As frm_UI_Main = Nothing
-        While окно Is Nothing AndAlso Now < конец
-            Thread.Sleep(100)
-            окно = Application.OpenForms.OfType(Of frm_UI_Main).Where(Function(ф) Not прежние.Contains(ф) AndAlso ф.IsHandleCreated AndAlso ф.Visible).FirstOrDefault()
-        End While
-        Assert.False(GlobalPref.WaitIfUpdate)
-        Return окно
-    End Function
-
     ''' <summary>The tests' home folder starts with no desktop folder; the program makes it.</summary>
     Private Shared Function Ярлык() As String
         Return Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), "WoT TelriDex.lnk")
@@ -37,6 +23,7 @@ Public Class PreferencesTests
     Public Sub НастройкиПрограммыПрименяютсяСохраняютсяИЧитаютсяПослеПерезапуска()
         Dim программа As ManualResetEventSlim = Nothing
         Dim окно = ЗапуститьПрограммуДо(программа)
+        Assert.False(GlobalPref.WaitIfUpdate)
         Dim настройки As frm_UI_Preferences = Nothing
         окно.Invoke(Sub()
                         окно.НастройкиToolStripMenuItem3.PerformClick()
@@ -93,6 +80,7 @@ Public Class PreferencesTests
     Public Sub НастройкиPreferencesXmlСохраняютсяИПоказываютсяСнова()
         Dim программа As ManualResetEventSlim = Nothing
         Dim окно = ЗапуститьПрограммуДо(программа)
+        Assert.False(GlobalPref.WaitIfUpdate)
         Dim видны As New List(Of Boolean)
         окно.Invoke(Sub()
                         окно.НастройкиКлиентаИгрыToolStripMenuItem.PerformClick()

@@ -6,23 +6,6 @@ Imports System.Threading
 ''' </summary>
 Public Class SortingTests
 
-    ''' <summary>
-    ''' Waits for the program's message box (Mono's MessageBox.MessageBoxForm among the open
-    ''' forms), returns its text and closes it.
-    ''' </summary>
-    Private Function ЗакрытьСообщение(окно As Form) As String
-        Dim сообщение As Form = Nothing
-        Dim конец As Date = Now.AddSeconds(30)
-        While сообщение Is Nothing AndAlso Now < конец
-            Thread.Sleep(100)
-            сообщение = НаФорме(окно, Function() Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(ф) ф.GetType().Name = "MessageBoxForm"))
-        End While
-        Assert.NotNull(сообщение)
-        Dim текст As String = НаФорме(сообщение, Function() CStr(сообщение.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(сообщение)))
-        сообщение.Invoke(Sub() сообщение.Close())
-        Return текст
-    End Function
-
     ''' <summary>Starts the program on the file, opens the sorting window, sets it and starts.</summary>
     Private Function Сортировать(файл As String, настроить As Action(Of Frm_UI_SortingPrefs_2021)) As frm_UI_Main
         Dim окно As frm_UI_Main = ЗапуститьПрограмму(файл)
@@ -66,7 +49,7 @@ Public Class SortingTests
             ф.CheckBox_BattleDate.Checked = True
             ф.CheckBox_Server.Checked = True
         End Sub)
-        Dim итог As String = ЗакрытьСообщение(окно)
+        Dim итог As String = ЗакрытьДиалог()
         For Each строка In {"Всего обработано реплеев: 8", "Переименовано/перемещено: 5", "В том числе неполных реплеев: 2", "Оставлены на месте: 1", "Удалено дублей: 1"}
             Assert.Contains(строка, итог)
         Next
@@ -92,7 +75,7 @@ Public Class SortingTests
         Assert.True(НаФорме(отмена, Function() отмена.Visible))
         отмена.Invoke(Sub() GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(отмена,
                           {New DragEventArgs(New DataObject(DataFormats.FileDrop, {папка}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)}))
-        Assert.Equal("Перемещено файлов: 6" & vbCrLf & "Удалено папок: 7", ЗакрытьСообщение(окно))
+        Assert.Equal("Перемещено файлов: 6" & vbCrLf & "Удалено папок: 7", ЗакрытьДиалог())
 
         Assert.Empty(Directory.GetDirectories(папка))
         ' Names kept; a clash gets "_1".
@@ -115,11 +98,11 @@ Public Class SortingTests
             ф.RB_NotMakeFolders.Checked = True
             ф.RB_NotChangeName.Checked = True
         End Sub)
-        Dim сообщение As String = ЗакрытьСообщение(окно)
+        Dim сообщение As String = ЗакрытьДиалог()
         Dim логи() As String = Directory.GetFiles(папка, "_лог_ошибок_перемещения_*.txt")
         Assert.Contains(Path.GetFileName(логи.Single()), сообщение)
         Assert.Contains(файлы(1), File.ReadAllText(логи(0)))
-        Dim итог As String = ЗакрытьСообщение(окно)
+        Dim итог As String = ЗакрытьДиалог()
         Assert.Contains("Не удалось обработать: 1", итог)
         Assert.Contains("Оставлены на месте: 2", итог)
         Assert.All(файлы, Sub(ф) Assert.True(File.Exists(ф)))

@@ -98,8 +98,13 @@ Public Module ПомощникТестов
     ''' main window once it is shown. Touch the window through НаФорме.
     ''' </summary>
     Public Function ЗапуститьПрограмму(ParamArray аргументы As String()) As frm_UI_Main
+        Return ЗапуститьПрограммуДо(Nothing, аргументы)
+    End Function
+
+    ''' <summary>As ЗапуститьПрограмму; кончилась is set when the program has ended.</summary>
+    Public Function ЗапуститьПрограммуДо(ByRef кончилась As ManualResetEventSlim, ParamArray аргументы As String()) As frm_UI_Main
         Dim прежние As List(Of frm_UI_Main) = Application.OpenForms.OfType(Of frm_UI_Main).ToList()
-        НачатьПрограмму(аргументы)
+        кончилась = НачатьПрограмму(аргументы)
         Dim окно As frm_UI_Main = Nothing
         Dim конец As Date = Now.AddSeconds(90)
         While окно Is Nothing AndAlso Now < конец
@@ -148,6 +153,25 @@ Public Module ПомощникТестов
             Thread.Sleep(20)
         End While
         Return условие()
+    End Function
+
+    ''' <summary>
+    ''' Waits for the next message box or input box (modal, so a user answers it), closes it as its
+    ''' close box does and returns its text; an input box closed so gives "".
+    ''' </summary>
+    Public Function ЗакрытьДиалог() As String
+        Dim конец As Date = Now.AddSeconds(30)
+        While Now < конец
+            For Each окно In Application.OpenForms.Cast(Of Form).ToList()
+                Dim текст As Reflection.FieldInfo = окно.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                If текст IsNot Nothing OrElse окно.GetType() Is GetType(Form) Then
+                    окно.Invoke(Sub() окно.Close())
+                    Return If(текст Is Nothing, окно.Text, CStr(текст.GetValue(окно)))
+                End If
+            Next
+            Thread.Sleep(100)
+        End While
+        Throw New TimeoutException()
     End Function
 
 End Module

@@ -270,18 +270,18 @@ Public Module Mod_MyReplays
                 ThisReplay.Matrix.CollectionOf_vehicleType.Add(игрок.VehicleType, игрок.TypeCompDescr)
             End If
 
-            If игрок.WG_ID <> "" Then
-                ThisReplay.Matrix.WgId_BattleId(игрок.WG_ID) = battleId
-                ThisReplay.Matrix.BattleId_WgId(battleId) = игрок.WG_ID
-                Dim кластер As String = КластерДляСтатистики(ThisReplay.Arena.ServerPrefs.ServerCluster)
-                If кластер <> "" Then ThisReplay.Matrix.WgId_Cluster(игрок.WG_ID) = кластер
-            End If
+            If игрок.WG_ID <> "" Then ЗапомнитьАккаунт(игрок.WG_ID, battleId)
             ThisReplay.Arena.Gamers.Add(battleId, игрок)
         Next
 
         ' Vehicles and the names that need every player: a changed vehicle is known by its
         ' typeCompDescr from the player that started in it.
         Dim номерВКоманде As New Dictionary(Of String, Integer)
+        ' The player's pages. The kttc.ru link (the old window's, for the ru cluster) gets the
+        ' current nick added by the result window; the WG profile lies on the cluster's own
+        ' site, named as the statistics API names its hosts (na is .com).
+        Dim сайтWG As String = КластерДляСтатистики(ThisReplay.Arena.ServerPrefs.ServerCluster)
+        If сайтWG = "na" Then сайтWG = "com"
         For Each игрок In ThisReplay.Arena.Gamers.Values
             For Each машина In игрок.Vehicles.Values
                 Dim tcd As String = If(машина.Tags.ContainsKey("typeCompDescr"), машина.Tags("typeCompDescr"), "")
@@ -295,11 +295,6 @@ Public Module Mod_MyReplays
             Dim клан As String = If(игрок.Tags.ContainsKey("clanAbbrev"), игрок.Tags("clanAbbrev"), "")
             игрок.ПолныйНик = имя & If(клан <> "", "[" & клан & "]", "")
             игрок.НикДляКттс = имя
-            ' The player's pages. The kttc.ru link (the old window's, for the ru cluster) gets the
-            ' current nick added by the result window; the WG profile lies on the cluster's own
-            ' site, named as the statistics API names its hosts (na is .com).
-            Dim сайтWG As String = КластерДляСтатистики(ThisReplay.Arena.ServerPrefs.ServerCluster)
-            If сайтWG = "na" Then сайтWG = "com"
             If сайтWG = "ru" Then игрок.WebResourses.Ktts = "http://kttc.ru/wot/ru/user/"
             If игрок.WG_ID <> "" AndAlso сайтWG <> "" AndAlso сайтWG <> "china" Then
                 игрок.WebResourses.WorldOfTanks = "https://worldoftanks." & сайтWG & "/community/accounts/" & игрок.WG_ID & "-" & имя & "/"
@@ -399,10 +394,7 @@ Public Module Mod_MyReplays
                 .BattleId = ThisReplay.Matrix.Nickname_BattleId(Значение(старт, "playerName"))
                 If .WgId <> "" Then
                     ThisReplay.Arena.Gamers(.BattleId).WG_ID = .WgId
-                    ThisReplay.Matrix.WgId_BattleId(.WgId) = .BattleId
-                    ThisReplay.Matrix.BattleId_WgId(.BattleId) = .WgId
-                    Dim кластер As String = КластерДляСтатистики(ThisReplay.Arena.ServerPrefs.ServerCluster)
-                    If кластер <> "" Then ThisReplay.Matrix.WgId_Cluster(.WgId) = кластер
+                    ЗапомнитьАккаунт(.WgId, .BattleId)
                 End If
             End If
             Dim автор As Cls_WR_Gamer = ThisReplay.Arena.Gamers(.BattleId)
@@ -624,6 +616,14 @@ Public Module Mod_MyReplays
             Case Else : Return СписокРежимов.СлучайныйБой
         End Select
     End Function
+
+    ''' <summary>Joins a player's account to his battle id, and to the cluster statistics ask.</summary>
+    Private Sub ЗапомнитьАккаунт(wgId As String, battleId As String)
+        ThisReplay.Matrix.WgId_BattleId(wgId) = battleId
+        ThisReplay.Matrix.BattleId_WgId(battleId) = wgId
+        Dim кластер As String = КластерДляСтатистики(ThisReplay.Arena.ServerPrefs.ServerCluster)
+        If кластер <> "" Then ThisReplay.Matrix.WgId_Cluster(wgId) = кластер
+    End Sub
 
     ''' <summary>The cluster words of the statistics requests: ru, eu, na, asia, china.</summary>
     Private Function КластерДляСтатистики(кластерСервера As String) As String
