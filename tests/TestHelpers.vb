@@ -26,6 +26,9 @@ Public Module ПомощникТестов
     Private ReadOnly Задания As New Concurrent.BlockingCollection(Of Action)
     Private ПотокОкон As Thread
     Private ЗаданиеИдёт As Boolean
+    Private НомерЗадания As Integer
+    ''' <summary>A control of the window thread, to reach a program left running with no window.</summary>
+    Private Посредник As Control
 
     ''' <summary>
     ''' One thread runs every window of the tests, one job after the other, as one program would: Mono
@@ -37,7 +40,10 @@ Public Module ПомощникТестов
             Application.SetUnhandledExceptionMode(UnhandledExceptionMode.CatchException)
             AddHandler Application.ThreadException, Sub(s, e) ОшибкиОкон.Add(e.Exception)
             ПотокОкон = New Thread(Sub()
+                                      Посредник = New Control
+                                      Посредник.CreateControl()
                                       For Each задание In Задания.GetConsumingEnumerable()
+                                          НомерЗадания += 1
                                           ЗаданиеИдёт = True
                                           ' Under Mono an error in a timer's tick leaves Application.Run
                                           ' instead of reaching ThreadException: it is kept, and the
@@ -54,16 +60,20 @@ Public Module ПомощникТестов
             ПотокОкон.IsBackground = True
             ПотокОкон.Start()
         End If
-        ' A program left running by an earlier test ends when its main window closes; the windows
-        ' left after it are closed by a job, again while closing one shows another (the main one).
-        Dim конец As Date = Now.AddSeconds(30)
-        While ЗаданиеИдёт AndAlso Now < конец
-            For Each окно In Application.OpenForms.OfType(Of frm_UI_Main).ToList()
+        ' A program left running by an earlier test ends when its main window closes; one that runs
+        ' on with no window left (seen under Mono) has its message loop ended. The windows left
+        ' after it are closed by a job, again while closing one shows another (the main one).
+        Dim начало As Date = Now
+        Dim оставленное As Integer = НомерЗадания
+        While ЗаданиеИдёт AndAlso Now < начало.AddSeconds(30)
+            Dim главные As List(Of frm_UI_Main) = Application.OpenForms.OfType(Of frm_UI_Main).ToList()
+            For Each окно In главные
                 Try
                     окно.BeginInvoke(Sub() окно.Close())
                 Catch ex As Exception
                 End Try
             Next
+            If главные.Count = 0 AndAlso Now > начало.AddSeconds(5) Then Посредник.BeginInvoke(Sub() If НомерЗадания = оставленное Then Application.ExitThread())
             Thread.Sleep(200)
         End While
         Задания.Add(Sub()

@@ -78,8 +78,8 @@ Public Class UpdaterTests
             Try
                 My.Settings.sCheckQUASAREN = "localhost:" & сервер.Порт
                 Dim тексты = ЗапуститьПрограмму(DialogResult.Yes)
-                Assert.Contains("v0.9.10", тексты.Single())
-                Assert.Contains("1.14.1", тексты.Single())
+                Assert.Contains("v0.9.10", Assert.Single(тексты))
+                Assert.Contains("1.14.1", Assert.Single(тексты))
                 ' Unzipped; the new exe is named by its CRC32 and replace.quasaren names it.
                 Dim замена = System.Xml.Linq.XDocument.Load(Path.Combine(webtemp, "replace.quasaren"))
                 Assert.True(File.Exists(Path.Combine(webtemp, "updater.exe")))
@@ -87,7 +87,7 @@ Public Class UpdaterTests
                 Assert.Equal(Path.GetFileName(новый), New cls_AutoUpdater().GetCRC32fromFile(новый))
 
                 тексты = ЗапуститьПрограмму(DialogResult.Yes)
-                Assert.StartsWith("Обновление успешно завершено!", тексты.Single())
+                Assert.StartsWith("Обновление успешно завершено!", Assert.Single(тексты))
                 Assert.Empty(Directory.GetFiles(webtemp))
             Finally
                 My.Settings.sCheckQUASAREN = ""
