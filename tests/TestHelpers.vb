@@ -61,19 +61,19 @@ Public Module ПомощникТестов
             ПотокОкон.Start()
         End If
         ' A program left running by an earlier test ends when its main window closes; one that runs
-        ' on with no window left (seen under Mono) has its message loop ended. The windows left
-        ' after it are closed by a job, again while closing one shows another (the main one).
+        ' on after that (seen under Mono, with no window left) has its message loop ended. The
+        ' windows left after it are closed by a job, again while closing one shows another (the
+        ' main one).
         Dim начало As Date = Now
         Dim оставленное As Integer = НомерЗадания
         While ЗаданиеИдёт AndAlso Now < начало.AddSeconds(30)
-            Dim главные As List(Of frm_UI_Main) = Application.OpenForms.OfType(Of frm_UI_Main).ToList()
-            For Each окно In главные
+            For Each окно In Application.OpenForms.OfType(Of frm_UI_Main).ToList()
                 Try
                     окно.BeginInvoke(Sub() окно.Close())
                 Catch ex As Exception
                 End Try
             Next
-            If главные.Count = 0 AndAlso Now > начало.AddSeconds(5) Then Посредник.BeginInvoke(Sub() If НомерЗадания = оставленное Then Application.ExitThread())
+            If Now > начало.AddSeconds(5) Then Посредник.BeginInvoke(Sub() If НомерЗадания = оставленное Then Application.ExitThread())
             Thread.Sleep(200)
         End While
         Задания.Add(Sub()
