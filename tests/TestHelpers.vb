@@ -62,8 +62,8 @@ Public Module ПомощникТестов
         End If
         ' A program left running by an earlier test ends when its main window closes; one that runs
         ' on after that (seen under Mono, with no window left) has its message loop ended. The
-        ' windows left after it are closed by a job, again while closing one shows another (the
-        ' main one).
+        ' windows left after it are disposed by a job: closing them would run their handlers, which
+        ' show the main window again, a new one with its own start and update check.
         Dim начало As Date = Now
         Dim оставленное As Integer = НомерЗадания
         While ЗаданиеИдёт AndAlso Now < начало.AddSeconds(30)
@@ -77,10 +77,8 @@ Public Module ПомощникТестов
             Thread.Sleep(200)
         End While
         Задания.Add(Sub()
-                        For проход = 1 To 5
-                            For Each окно In Application.OpenForms.Cast(Of Form).OrderBy(Function(ф) TypeOf ф Is frm_UI_Main).ToList()
-                                окно.Close()
-                            Next
+                        For Each окно In Application.OpenForms.Cast(Of Form).ToList()
+                            окно.Dispose()
                         Next
                     End Sub)
     End Sub
