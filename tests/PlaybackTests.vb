@@ -174,7 +174,35 @@ Public Class PlaybackTests
         Assert.True(ЖдатьПока(Function() След(ПапкаКлиента(папка, 1)).Length > 0))
         Assert.Equal({реплей}, След(ПапкаКлиента(папка, 1)))
         Assert.True(НаФорме(окно, Function() пути.IsDisposed AndAlso окно.Visible AndAlso ОткрытаяФорма(Of frm_UI_ColorLegend)(окно) Is Nothing))
+        ' The closed window keeps its folders (Mono removes the grid's rows as it disposes it).
+        Assert.Equal(String.Join("|", папка, ПапкаКлиента(папка, 1), пустая), File.ReadAllText(GlobalPref.ФайлПутейкКлиентам))
         окно.Invoke(Sub() окно.Close())
+    End Sub
+
+    <Fact>
+    Public Sub ОткрытьИИграть_ИграетРеплейИЗавершаетПрограмму_тожеПослеВыбораКлиента()
+        Dim реплей As String = Directory.GetFiles(НоваяПапкаРеплеев(), "20200503*").Single
+        Dim ошибок As Integer = ОшибкиОкон.Count
+        Try
+            Dim папка As String = ПапкаКлиентов("v.1.14.0.5 #123")
+            Assert.True(НачатьПрограмму(реплей & " /play").Wait(60000))
+            Assert.True(ЖдатьПока(Function() След(ПапкаКлиента(папка, 0)).Length > 0))
+            Assert.Equal({реплей}, След(ПапкаКлиента(папка, 0)))
+
+            папка = ПапкаКлиентов("v.1.14.0.5 #123", "v.1.14.0.5 #123")
+            Dim кончилась = НачатьПрограмму(реплей & " /play")
+            Dim выбор As frm_UI_ClientSelector = Nothing
+            Assert.True(ЖдатьПока(Function()
+                                      выбор = Application.OpenForms.OfType(Of frm_UI_ClientSelector).FirstOrDefault()
+                                      Return выбор IsNot Nothing AndAlso выбор.IsHandleCreated
+                                  End Function, 60))
+            выбор.Invoke(Sub() Событие(выбор.DataGridView1, "OnKeyPress", New KeyPressEventArgs(ChrW(Keys.Enter))))
+            Assert.True(кончилась.Wait(60000))
+            Assert.True(ЖдатьПока(Function() След(ПапкаКлиента(папка, 0)).Concat(След(ПапкаКлиента(папка, 1))).Any()))
+            Assert.Equal(ошибок, ОшибкиОкон.Count)
+        Finally
+            playOpenedFileAndClose = False
+        End Try
     End Sub
 
     ''' <summary>

@@ -331,8 +331,9 @@ to_root_add:
 
     Private Sub DataGridView1_RowsRemoved(sender As Object, e As DataGridViewRowsRemovedEventArgs) Handles DataGridView1.RowsRemoved
         ' Mono reports clearing the empty grid on Load as 0 rows removed (Windows Forms raises
-        ' nothing); saving then would empty the paths file before it is read.
-        If e.RowCount = 0 Then Exit Sub
+        ' nothing), and it removes the rows while the window is disposed; saving then would empty
+        ' the paths file.
+        If e.RowCount = 0 OrElse Disposing OrElse IsDisposed Then Exit Sub
         CохранитьПутивФайл()
         ПостроитьДрево()
     End Sub

@@ -97,8 +97,10 @@ Public Class frm_UI_ClientSelector
 
 
     Private Sub ClientSelector_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If завершитьРаботу Then
-            frm_UI_Main.Close()
+        If playOpenedFileAndClose Then
+            ' After a launch the main window has closed itself; asking for it again would make a new
+            ' one, which Mono cannot do once the first is gone.
+            If Application.OpenForms.OfType(Of frm_UI_Main).Any() Then frm_UI_Main.Close()
         Else
             frm_UI_Main.Show()
         End If

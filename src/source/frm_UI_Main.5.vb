@@ -732,9 +732,9 @@ Partial Public Class frm_UI_Main
             ' The replay path is quoted so spaces in it survive as one argument. It comes from
             ' ThisReplay, not dropFileName.
             Process.Start(клиент, Chr(34) & ПолучитьПутькРеплею() & Chr(34))
-            ' When the application is set to finish, the form closes right after the launch
-            ' instead of minimizing.
-            If Not завершитьРаботу Then
+            ' In play-and-close mode (" /play"), the form closes right after the launch instead
+            ' of minimizing.
+            If Not playOpenedFileAndClose Then
 
                 Me.WindowState = FormWindowState.Minimized
                 путьКлиентаВоспроизводящегоРеплей = клиент
