@@ -13,6 +13,7 @@ Public Class ReplayReaderTests
             Assert.Equal("ПОРАЖЕНИЕ", .RollResult.TeamsResult("2").РезультатБоя)
             Assert.Equal("7:00", .RollResult.Продолжительность)
             Assert.Equal(1, .Arena.Gamers("11").Result.Фрагов)
+            Assert.Equal(2.5, .Arena.Gamers("11").Result.ПройденоКилометров)
             Assert.Equal({"11"}, .Arena.Gamers("21").Result.УбившиеЭтогоИгрока.Keys.ToArray())
             Assert.Equal({"21"}, .Arena.Gamers("11").Result.СписокУбитых.ToArray())
             Assert.False(.Arena.Gamers("21").IsAlive)
@@ -71,6 +72,12 @@ Public Class ReplayReaderTests
         ПодготовитьПапкуКонтента()
         Dim папка As String = НоваяПапкаРеплеев()
         Dim путь As String = Path.Combine(папка, "rules.wotreplay")
+
+        ' A replay with no results block: the outcome is unknown.
+        ПрочестьФайлКакРеплей(Directory.GetFiles(папка, "20200504*").Single, GlobalPref.ReadModes.ForUI)
+        Assert.False(ThisReplay.FileOnHdd.IsFullReplay)
+        Assert.Equal({"", ""}, {ThisReplay.RollResult.TeamsResult("1").РезультатБоя, ThisReplay.RollResult.TeamsResult("2").РезультатБоя})
+        Assert.Equal("", ThisReplay.RollResult.TeamsResult("2").РезультатБояРасширенно)
 
         ' A server in no cluster list: read all the same, with no accounts to ask statistics for.
         ' The author's second vehicle (the enemy's type) is not named by the start block's first one.

@@ -262,6 +262,7 @@ Public Class Cls_WR_Gamer
         Result.УничтоженоСоюзников = Получить_УничтоженоСоюзников()
         Result.Фрагов = Получить_Фрагов()
         Result.ОсталосьЗдоровья = Получить_ОсталосьЗдоровья()
+        Result.ПройденоКилометров = Получить_ПройденоКилометров()
         ПосчитатьСуммарныйУрон()
 
         ' ### Рейтинг для одного боя, если на одной машине сыгран бой
@@ -437,6 +438,13 @@ Public Class Cls_WR_Gamer
         Dim Result As Integer = 0
         For Each vehicleID In Vehicles.Keys
             Result += Vehicles(vehicleID).Results.Фрагов
+        Next
+        Return Result
+    End Function
+    Public Function Получить_ПройденоКилометров() As Double
+        Dim Result As Double = 0
+        For Each vehicleID In Vehicles.Keys
+            Result += Vehicles(vehicleID).Results.ПройденоКилометров
         Next
         Return Result
     End Function
