@@ -39,6 +39,14 @@ Public Class DevToolsTests
     End Sub
 
     <Fact>
+    Public Sub СкриншотерМиникарты_ОткрываетсяИПроверяетБазуОбъектов()
+        Dim окно = ЗапуститьПрограмму()
+        окно.BeginInvoke(Sub() окно.FrmDEVMiniMapScreenshoterToolStripMenuItem.PerformClick())
+        Assert.Equal("Не удается подключить БД объектов карт", ЗакрытьДиалог())
+        окно.Invoke(Sub() окно.Close())
+    End Sub
+
+    <Fact>
     Public Sub СканерРеплеев_СчитаетПрочитанные_ИСобираетНеизвестные_typeCompDescr()
         Dim папка = НоваяПапкаРеплеев()
         ' Enemy3's T-34-85 under a code the vehicle table does not have.

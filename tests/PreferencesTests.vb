@@ -119,4 +119,12 @@ Public Class PreferencesTests
         Registry.CurrentUser.DeleteSubKeyTree("Software\Classes\.wotreplay")
     End Sub
 
+    <Fact>
+    Public Sub СохранениеОставляетНепрочитаннойНастройкеЕёЗначениеПоУмолчанию()
+        Dim настройки As New My.MySettings
+        Dim прочитана = настройки.bSilentUpdate
+        настройки.Save()
+        Assert.Equal("updates.example", New My.MySettings().sUpdatesHost)
+    End Sub
+
 End Class
