@@ -15,7 +15,7 @@ Public Class AllUserPaths
         DataGridView1.ForeColor = fonColor
         DataGridView1.GridColor = textColor
         DataGridView1.Columns(0).HeaderCell.Style.BackColor = fonColor
-        DataGridView1.Columns(0).HeaderCell.Style.ForeColor = fonColor
+        DataGridView1.Columns(0).HeaderCell.Style.ForeColor = textColor
         ЗагрузитьПутиИзФайла()
         ПостроитьДрево()
         Button1.ForeColor = textColor
@@ -146,8 +146,8 @@ Public Class AllUserPaths
                     posStart = arrClientPaths(j).LastIndexOf("\")
                     ' A folder row matches a client when the client path's last backslash sits
                     ' right at the folder's length: folder "C:\G" (4 chars) matches "C:\G\x",
-                    ' whose last "\" is at index 4. Only the lengths are compared here.
-                    If Len(strFolderWithReplay) = posStart Then
+                    ' whose last "\" is at index 4. The text before that "\" must equal the folder.
+                    If Len(strFolderWithReplay) = posStart AndAlso Microsoft.VisualBasic.Left(arrClientPaths(j), posStart) = strFolderWithReplay Then
                         With node
                             .Text = .Text & " - " & arrClientNames(j)
                         End With
