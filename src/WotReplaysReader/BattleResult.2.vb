@@ -215,6 +215,7 @@ Partial Public Class BattleResult
     ''' </summary>
     Sub ПоказатьКартинкуТанка(ByVal ИД As String)
         Dim im As Image = PictureTank.Image
+        Dim bg As Image = PictureTank.BackgroundImage
         Dim vehicleName As String
         Dim FileName As String
 
@@ -228,9 +229,13 @@ Partial Public Class BattleResult
         ' stays.
         If IO.File.Exists(FileName) Then
             PictureTank.BackgroundImage = System.Drawing.Bitmap.FromFile(FileName)
+            If Not bg Is Nothing Then bg.Dispose()
         Else
             FileName = ПутьХраненияКартинок & "\0000_noimage.png"
-            If IO.File.Exists(FileName) Then PictureTank.BackgroundImage = System.Drawing.Bitmap.FromFile(FileName)
+            If IO.File.Exists(FileName) Then
+                PictureTank.BackgroundImage = System.Drawing.Bitmap.FromFile(FileName)
+                If Not bg Is Nothing Then bg.Dispose()
+            End If
         End If
     End Sub
 
