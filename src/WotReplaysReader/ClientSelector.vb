@@ -82,7 +82,7 @@ Public Class ClientSelector
 
     Private Sub DataGridView1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DataGridView1.KeyPress
         ' Enter can move the current cell before KeyPress arrives, so Play prefers the name saved
-        ' on the last Up or Down key.
+        ' on the last Up or Down key or mouse click.
         If e.KeyChar = Chr(13) Then
             Play()
         End If
@@ -90,6 +90,12 @@ Public Class ClientSelector
 
     Private Sub DataGridView1_KeyUp(sender As Object, e As KeyEventArgs) Handles DataGridView1.KeyUp
         If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Then
+            выбраноКлавой = Me.DataGridView1.CurrentCell.Value.ToString
+        End If
+    End Sub
+
+    Private Sub DataGridView1_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellClick
+        If e.RowIndex >= 0 Then
             выбраноКлавой = Me.DataGridView1.CurrentCell.Value.ToString
         End If
     End Sub
