@@ -87,7 +87,7 @@ Public Class FilePopup
             Dim i As Integer = 1
             Do While tt = False
                 ' On a clash it tries name_1.ext, name_2.ext and so on until a free name turns up.
-                f = TargetPath & "\" & Replace(FileInfo.Name, FileInfo.Extension, "") & "_" & i & FileInfo.Extension
+                f = TargetPath & "\" & IO.Path.GetFileNameWithoutExtension(FileInfo.Name) & "_" & i & FileInfo.Extension
                 If IO.File.Exists(f) = False Then tt = True
                 i += 1
             Loop
