@@ -142,6 +142,7 @@ Partial Public Class Form1
         s = New Regex(userNick & """" & ", " & """" & strkey & "(.*?)" & ", ", RegexOptions.Singleline) ' найдет prebattleID комманды ""25816805143"": {"
         n = s.Matches(strDataNick)
 
+        r = ""
         If n.Count > 0 Then r = n.Item(0).Value
         r = Replace(r, userNick, "")
         r = Replace(r, strkey, "")
