@@ -202,6 +202,7 @@ Partial Public Class Form1
         arrName.Add("ремонт")
         arrData.Add(mStr & mInt2)
 
+        mInt2 = 0
         Try 'Вычитаем авто пополнение боекомплекта
             mStr = arrData(arrName.IndexOf("autoLoadCost"))
         Catch ex As Exception
@@ -228,6 +229,7 @@ Partial Public Class Form1
         arrName.Add("пополнениебоекомплекта")
         arrData.Add(mStr & mInt2)
 
+        mInt2 = 0
         Try 'Вычитаем авто пополнение снаряжения
             mStr = arrData(arrName.IndexOf("autoEquipCost"))
         Catch ex As Exception
@@ -278,6 +280,7 @@ Partial Public Class Form1
         Catch ex As Exception
             mInt = 0
         End Try
+        mStr = ""
         ' finishReason 3 overrides the team comparison and turns the result into a draw, whichever
         ' team is listed as winner.
         Select Case mInt
@@ -305,6 +308,7 @@ Partial Public Class Form1
 
         '---------------------------Причина----------------------------
         mStr = "неизвестно"
+        mStr2 = ""
         ' mInt must still hold finishReason from the result step. Nothing in between reassigns it,
         ' so any new lookup placed above would break this mapping.
         Select Case mInt
