@@ -93,6 +93,8 @@ Partial Public Class Form1
             Dim myMatches = myRegExp.Matches(kusok)
             If myMatches.Count > 0 Then
                 str4 = myMatches(0).Value
+            Else
+                str4 = ""
             End If
             str4 = Replace(str4, myString, "")
             str4 = Replace(str4, "~", "")
@@ -153,6 +155,8 @@ Partial Public Class Form1
             Dim myMatches = myRegExp.Matches(kusok2)
             If myMatches.Count > 0 Then
                 str4 = myMatches(0).Value
+            Else
+                str4 = ""
             End If
             str4 = Replace(str4, myString, "")
             str4 = Replace(str4, "~", "")
