@@ -48,6 +48,7 @@ Partial Public Class Form1
                     xPictureBox = PictureBox3
             End Select
 
+            If xPictureBox.Image IsNot Nothing Then xPictureBox.Image.Dispose()
             xPictureBox.Image = Image.FromFile(pPath)
             xPictureBox.Visible = True
         End If
@@ -333,16 +334,23 @@ Partial Public Class Form1
                 LabelСоВзвод1.Text = ИнфоОСовзводном(1)
                 LabelСоВзвод1.Visible = True
                 PictureBox2.Visible = True
+            Else
+                LabelСоВзвод1.Visible = False
+                PictureBox2.Visible = False
             End If
 
             If arrDataВзводный2.Count > 0 Then
                 LabelСоВзвод2.Text = ИнфоОСовзводном(2)
                 LabelСоВзвод2.Visible = True
                 PictureBox3.Visible = True
+            Else
+                LabelСоВзвод2.Visible = False
+                PictureBox3.Visible = False
             End If
 
             Dim pPath As String = PicMaps & "\" & arrData(arrName.IndexOf("mapName")) & ".png"
             If File.Exists(pPath) Then
+                If PictureBoxMap.Image IsNot Nothing Then PictureBoxMap.Image.Dispose()
                 PictureBoxMap.Image = Image.FromFile(pPath)
                 PictureBoxMap.Visible = True
             End If
