@@ -31,7 +31,7 @@ Partial Public Class Form1
     Public Sub СкачиваниеКартинок()
 
         Dim ПроверятьЕтеще As Boolean = True
-        Dim ФайлСуществует As Boolean = System.IO.File.Exists(ПутьРаспаковкиКартинок + "\picts.zip")
+        Dim ФайлСуществует As Boolean = System.IO.File.Exists(ПутьРаспаковкиКартинок + "\pict.zip")
         Dim СтрокаИнфо As String = ""
         Dim ЗаголовокИнфо As String = ""
         If ФайлСуществует = False Then
@@ -44,7 +44,7 @@ Partial Public Class Form1
             GoTo 111
         ElseIf ФайлСуществует = True Then
             Dim СравнениеСCRC As String = DownloadCRC()
-            If СравнениеСCRC <> "" And СравнениеСCRC <> GetCRC32fromFile(ПутьРаспаковкиКартинок + "\picts.zip") Then
+            If СравнениеСCRC <> "" And СравнениеСCRC <> GetCRC32fromFile(ПутьРаспаковкиКартинок + "\pict.zip") Then
                 СтрокаИнфо = "Необходимо скачать обновлённый архив с изображениями карт и танков. Примерный объём трафика: 14 мегабайт." _
                              + vbNewLine + vbNewLine _
                              + "Скачать обновление карт и танков?"
@@ -65,6 +65,7 @@ Partial Public Class Form1
                     Exit Sub
                 ElseIf СкачатьАрхив = True Then
                     PictStat = "Распаковываю архив изображений"
+                    If System.IO.File.Exists(ПутьРаспаковкиКартинок + "\pict.zip") Then System.IO.File.Delete(ПутьРаспаковкиКартинок + "\pict.zip")
                     System.IO.File.Move(ПутьРаспаковкиКартинок + "\picttemp", ПутьРаспаковкиКартинок + "\pict.zip")
                     Dim zipPath = ПутьРаспаковкиКартинок + "\pict.zip"
 
@@ -227,7 +228,7 @@ Partial Public Class Form1
                             bt1 = R
                         Case "wins"
                             R = Replace(R, "%", "")
-                            win1 = Replace(R, ".", ",")
+                            win1 = Val(R)
                             win1 = Math.Round(win1)
                     End Select
                 Next
@@ -276,7 +277,7 @@ Partial Public Class Form1
                             bt2 = R
                         Case "wins"
                             R = Replace(R, "%", "")
-                            win2 = Replace(R, ".", ",")
+                            win2 = Val(R)
                             win2 = Math.Round(win2)
                     End Select
                 Next
@@ -325,7 +326,7 @@ Partial Public Class Form1
                             bt3 = R
                         Case "wins"
                             R = Replace(R, "%", "")
-                            win3 = Replace(R, ".", ",")
+                            win3 = Val(R)
                             win3 = Math.Round(win3)
                     End Select
                 Next
@@ -341,6 +342,12 @@ Partial Public Class Form1
             LabelЗапросСтаты1.Visible = False
             LabelЗапросСтаты2.Visible = False
             LabelЗапросСтаты3.Visible = False
+
+            If e.Error IsNot Nothing Then
+                MsgBox("При запросе статистики произошла ошибка:" + vbNewLine + vbNewLine + e.Error.Message)
+                ArrNicks.Clear()
+                Exit Sub
+            End If
 
             If ok1 = True Then
                 Stata_1.Visible = True
