@@ -293,6 +293,8 @@ Partial Public Class Form1
     End Function
 
 
+    Private bformvisible As Boolean = False
+
     Private Sub ПроверитьОбновление_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         If AfterUpdate Then
             Hide()
@@ -356,7 +358,7 @@ Partial Public Class Form1
                     & "Желаете обновить программу прямо сейчас?"
         End If
 
-        Dim bformvisible As Boolean = False
+        bformvisible = False
 
         If Me.Visible Then
             bformvisible = True
@@ -389,6 +391,8 @@ L1:
     Private Sub СкачатьОбновление_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles СкачатьОбновление.RunWorkerCompleted
         If Not bFileLoaded Then
             MsgBox("Ошибка при скачивании обновления, обновление отменено", MsgBoxStyle.Exclamation)
+            ИдетПроверкаОбновлений = False
+            If bformvisible Then Show()
             Exit Sub
         End If
         '-----------------------------------------------------------------------------------------------
@@ -408,6 +412,8 @@ L1:
         Catch ex As Exception
             MsgBox("При распаковке обновления произошла ошибка:" & vbCrLf & vbCrLf & ex.ToString())
             If File.Exists(zipfnm) Then File.Delete(zipfnm)
+            ИдетПроверкаОбновлений = False
+            If bformvisible Then Show()
             Exit Sub
         End Try
 
@@ -432,9 +438,12 @@ L1:
                     '----------------------------------------------------------------------------------------
                     Process.Start(strRepPath)
                     Close()
+                    Exit Sub
                 End If
             End If
         Next
+        ИдетПроверкаОбновлений = False
+        If bformvisible Then Show()
     End Sub
 
     Function GetCRC32fromFile(ByVal sFileName As String) As String
