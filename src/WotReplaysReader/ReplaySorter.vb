@@ -70,6 +70,8 @@ Public Class ReplaySorter
             ' The file holds one '0' or '1' per control, in exactly the order SavePrefs writes
             ' them. Val of a non-digit gives 0, which means unchecked. Setting Checked fires the
             ' CheckedChanged handlers, so the cross-unchecking between options runs here too.
+            ' A shorter file restores what it holds; the remaining controls keep their defaults.
+            Try
             a = Val(s.Chars(i))
             ' в переменную помещаем число, которое пытаемся взять, если ошибка - получаем 0 (см. VB-help)
             CheckBox1.Checked = a
@@ -150,6 +152,8 @@ Public Class ReplaySorter
             i += 1
             a = Val(s.Chars(i))
             CheckBox8.Checked = a
+            Catch ex As IndexOutOfRangeException
+            End Try
         End If
 
         If IO.File.Exists(ФайлНастроекПапок) = True Then
