@@ -123,6 +123,8 @@ Module Статистика
     ''' </summary>
     Friend массивыСвободныДляЗаписи As Boolean = True
 
+    Private ReadOnly блокировкаМассивов As New Object
+
     Private tank_Tiers As New ArrayList
 
     ''' <summary>
@@ -345,6 +347,10 @@ Module Статистика
                         WG = value
                     Case "last_battle"
                         count = value
+                        ' год идёт после запятой внутри даты
+                        If count2 < arRating.Length - 1 AndAlso InStr(arRating(count2 + 1), ":") = 0 Then
+                            count &= "," & arRating(count2 + 1)
+                        End If
                     Case "battles"
                         Quantity = value
                     ' The value becomes a Double only after "." is swapped for ",", so the
@@ -368,6 +374,7 @@ Module Статистика
                 ' сосед в очереди всё время проверяет массив и если
                 ' есть перезаполнение, то сохраняет данные сь неё
                 ' пока соседний процесс сохраняет данные, этот ждёт
+                SyncLock блокировкаМассивов
                 Do Until массивыСвободныДляЗаписи = True
                     ' ждать
                 Loop
@@ -385,6 +392,7 @@ Module Статистика
                 arrStatParseDate.Add(ПреобразоватьДатувЧисло(Now))
                 arrStatActualName.Add(nickname)
                 массивыСвободныДляЗаписи = True ' освобождаем массивы
+                End SyncLock
             End If
 
         End If
@@ -1254,6 +1262,7 @@ Module Статистика
 
         ' The flag stays False until all nine Adds are done, so every writer has to follow this
         ' same wait-set-add-reset order to keep the lists aligned.
+        SyncLock блокировкаМассивов
         While массивыСвободныДляЗаписи = False
             'сидеть
         End While
@@ -1269,6 +1278,7 @@ Module Статистика
         arrStatParseDate.Add(ПреобразоватьДатувЧисло(Now))
         arrStatActualName.Add(nickname)
         массивыСвободныДляЗаписи = True ' освобождаем массивы
+        End SyncLock
 #End Region
 
     End Sub
@@ -1371,7 +1381,7 @@ Module Статистика
         ' Cut out only this account's block from кешРезультатовВсехИгроков. If there is not
         ' exactly one match, elementArray stays empty and every value below keeps its default,
         ' including BattleTotal = 0.
-        myRegex = New Regex(account_id & """:{(.*?)last_battle_time"":(.*?)}", RegexOptions.Multiline)
+        myRegex = New Regex("""" & account_id & """:{(.*?)last_battle_time"":(.*?)}", RegexOptions.Multiline)
         myMatches = myRegex.Matches(кешРезультатовВсехИгроков)
         If myMatches.Count = 1 Then
             elementArray = myMatches(0).Value
@@ -1667,6 +1677,7 @@ Module Статистика
 
         Dim wn8Value As Double = 980 * rDamageC + 210 * rDamageC * rFragC + 155 * rFragC * rSpotC + 75 * rDefC * rFragC + 145 * Math.Min(1.8, rWinC)
 
+        SyncLock блокировкаМассивов
         While массивыСвободныДляЗаписи = False
             'сидеть
         End While
@@ -1682,6 +1693,7 @@ Module Статистика
         arrStatParseDate.Add(ПреобразоватьДатувЧисло(Now))
         arrStatActualName.Add(nickname)
         массивыСвободныДляЗаписи = True ' освобождаем массивы
+        End SyncLock
 
 #End Region
 
