@@ -335,7 +335,12 @@ Public Class cls_AutoUpdater
     Public Function ТекстОбновления()
         Dim увеличиласьВерсия As Boolean = False
 
-        Dim newXML As System.Xml.Linq.XDocument = System.Xml.Linq.XDocument.Parse(телоXml)
+        Dim newXML As System.Xml.Linq.XDocument
+        Try
+            newXML = System.Xml.Linq.XDocument.Parse(телоXml)
+        Catch ex As Exception
+            Return ""
+        End Try
 
         Dim newVer As String
         Dim newAddText As String = ""
@@ -652,7 +657,7 @@ Public Class cls_AutoUpdater
 
                     End Try
 
-                    результатТестаРесурса = результатТестаРесурса & "Результат проверки сервера " & i + 1 & " из " & arrServers.Length - 1 & ": " & isOk & vbNewLine
+                    результатТестаРесурса = результатТестаРесурса & "Результат проверки сервера " & i + 1 & " из " & arrServers.Length - If(arrServers(arrServers.Length - 1) = "", 1, 0) & ": " & isOk & vbNewLine
                 End Using
 
             End If
@@ -697,7 +702,7 @@ Public Class cls_AutoUpdater
                         Catch ex As Exception
 
                         End Try
-                        результатТестаНастройки = результатТестаНастройки & "Результат проверки сервера " & i + 1 & " из " & arrServers.Length - 1 & ": " & isOk & vbNewLine
+                        результатТестаНастройки = результатТестаНастройки & "Результат проверки сервера " & i + 1 & " из " & arrServers.Length - If(arrServers(arrServers.Length - 1) = "", 1, 0) & ": " & isOk & vbNewLine
                     End Using
 
                 End If
@@ -798,7 +803,7 @@ Public Class cls_AutoUpdater
             Dim lastNum As Integer = списокНовыхФайлов.Count - 1
 
             For i = 0 To lastNum
-                текущийСтатус = "Обновление файлов программы: " & Math.Round(100 * (i / lastNum), 0) & "%"
+                текущийСтатус = "Обновление файлов программы: " & Math.Round(100 * (i / Math.Max(lastNum, 1)), 0) & "%"
                 Dim uri As String = серверОбновлений & "/" & списокНовыхФайлов(i)
                 Dim byteFileItself() As Byte = wb.DownloadData(uri)
 
