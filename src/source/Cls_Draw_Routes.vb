@@ -121,7 +121,9 @@ Public Class Cls_Draw_Routes
     End Function
     Private Sub НарисоватьМестоУничтоженияАвтораРеплея(battle_id As String, ByRef изображение As Graphics)
 
-        НарисоватьМестоУничтоженияУчастникаБоя(battle_id, изображение, New Bitmap(New Cls_GetBitmap().FromSource("ui_minimap_obj_dead_self.png", False)))
+        Using череп As New Bitmap(New Cls_GetBitmap().FromSource("ui_minimap_obj_dead_self.png", False))
+            НарисоватьМестоУничтоженияУчастникаБоя(battle_id, изображение, череп)
+        End Using
 
     End Sub
 
@@ -139,6 +141,7 @@ Public Class Cls_Draw_Routes
                 g0.DrawImage(ort, 12 + 195, 12, 300, 300)
             End Using
         End Using
+        ldd.Dispose()
         Return карта
     End Function
 
@@ -184,7 +187,10 @@ Public Class Cls_Draw_Routes
         Dim sizes As String = ThisReplay.Arena.MapPrefs.СтрокаРазмеров
         ' An empty size string returns the blank 900x900 map and leaves sizeX, sizeY, compensX and
         ' compensY as set by the previous call.
-        If sizes.Count = 0 Then Return карта
+        If sizes.Count = 0 Then
+            header.Dispose()
+            Return карта
+        End If
         Dim splitSizes() As String = Split(sizes, "'")
 
         ' These instance fields are read by Calculate_X and Calculate_Y in every drawing method,
@@ -206,6 +212,7 @@ Public Class Cls_Draw_Routes
 
         НарисоватьОдинМаршрутСФрагами(ThisReplay.Author.BattleId, header)
 
+        header.Dispose()
         Return карта
     End Function
 
@@ -301,8 +308,10 @@ Public Class Cls_Draw_Routes
 
                         If newPoints.Count > 1 Then
 
-                            изображение.DrawCurve(New Pen(фон, 8), newPoints)
-                            изображение.DrawCurve(New Pen(линия, 2), newPoints)
+                            Using перо1 As New Pen(фон, 8), перо2 As New Pen(линия, 2)
+                                изображение.DrawCurve(перо1, newPoints)
+                                изображение.DrawCurve(перо2, newPoints)
+                            End Using
 
                         Else
                             Continue For
@@ -330,9 +339,9 @@ Public Class Cls_Draw_Routes
 
         End If
 
-        ' Kill icons are drawn only for the replay author's route. Other players return here and
-        ' never reach the skull below.
-        If имяФона <> ColorPacks.Type.авторРеплея Then Return
+        ' Kill icons are drawn only for the replay author's route. Other players skip them and
+        ' go on to the skull below.
+        If имяФона = ColorPacks.Type.авторРеплея Then
         '
         ' для автора реплея собираем дополнительное изображение с возможными фрагами
         Dim кол As Integer = Convert.ToInt32(ThisReplay.Arena.Gamers(battle_id).Result.Фрагов)
@@ -355,9 +364,10 @@ Public Class Cls_Draw_Routes
                         Dim Тип As String = КтоЭтотИгрок(eldar_id)
                         ' The victim's type selects the icon, so killed squad mates or allies get
                         ' their own images.
-                        Dim картинка As Bitmap = ColorPacks.ПолучитьФраг(Тип)
-                        ' кладем выстрел (образ фрага) на карту
-                        изображение.DrawImage(картинка, frag_point)
+                        Using картинка As Bitmap = ColorPacks.ПолучитьФраг(Тип)
+                            ' кладем выстрел (образ фрага) на карту
+                            изображение.DrawImage(картинка, frag_point)
+                        End Using
                     Else
                         Continue For
                     End If
@@ -372,8 +382,9 @@ Public Class Cls_Draw_Routes
                         Dim split3() As String = Split(lisa(lisa.Count - 1), "|")
                         Dim frag_point As New PointF(Calculate_X(compensX, sizeX, split3(0)) - 30, Calculate_Y(compensY, sizeY, split3(1)) - 21)
                         Dim Тип As String = КтоЭтотИгрок(eldar_id)
-                        Dim картинка As Bitmap = ColorPacks.ПолучитьФраг(Тип)
-                        изображение.DrawImage(картинка, frag_point)
+                        Using картинка As Bitmap = ColorPacks.ПолучитьФраг(Тип)
+                            изображение.DrawImage(картинка, frag_point)
+                        End Using
                     Else
                         Continue For
                     End If
@@ -381,11 +392,13 @@ Public Class Cls_Draw_Routes
             End If
 
         End If
+        End If
         ' раз в версии 0.9.15 автор реплея погибает не всегда, то добавляем проверку, что автор жив. Если жив, то черепаху не ставим.
         If Not isAlive And popX > 0 And popY > 0 Then
             Dim placeSkull = New PointF(popX - 30, popY - 22)
             изображение.DrawImage(map_skull, placeSkull)
         End If
+        map_skull.Dispose()
 
     End Sub
 
@@ -396,7 +409,10 @@ Public Class Cls_Draw_Routes
         Dim header As Graphics = Graphics.FromImage(карта)
 
         Dim sizes As String = ThisReplay.Arena.MapPrefs.СтрокаРазмеров
-        If sizes.Count = 0 Then Return карта
+        If sizes.Count = 0 Then
+            header.Dispose()
+            Return карта
+        End If
         Dim splitSizes() As String = Split(sizes, "'")
 
         sizeX = splitSizes(1)
@@ -461,6 +477,7 @@ Public Class Cls_Draw_Routes
 
         НарисоватьМестоУничтоженияАвтораРеплея(ThisReplay.Author.BattleId, header)
 
+        header.Dispose()
         Return карта
     End Function
 
@@ -484,6 +501,7 @@ Public Class Cls_Draw_Routes
         Dim header As New Bitmap(900, 900), header_g As Graphics = Graphics.FromImage(header)
 
         НарисоватьОдинМаршрутСФрагами(battle_id, header_g)
+        header_g.Dispose()
 
         Using g0 As Graphics = Graphics.FromImage(карта)
             Using ort As New Bitmap(header)
@@ -491,6 +509,7 @@ Public Class Cls_Draw_Routes
                 g0.DrawImage(ort, 14, 14, 334, 334)
             End Using
         End Using
+        header.Dispose()
 
         Return карта
     End Function
