@@ -34,7 +34,9 @@ Public Class Cls_GetBitmap
             If IO.File.Exists(pth) Then
                 ' Dictionary.Add throws if files names the same file twice. A missing name is
                 ' recorded in notExists only once.
-                res.Add(fl, New Bitmap(GetBitmapFromFile(pth)))
+                Using src As Bitmap = GetBitmapFromFile(pth)
+                    res.Add(fl, New Bitmap(src))
+                End Using
             Else
                 If Not notExists.Contains(fl) Then
                     notExists.Add(fl)
