@@ -58,11 +58,21 @@ Public Class Cls_JsonParserQUASAREN
         ' after the increment, so it is kept.
         Dim q As Integer = -1
         Dim flgClose = False
+        Dim inQuotes As Boolean = False
+        Dim escaped As Boolean = False
         For Each simbol As Char In strJson
+            If escaped Then
+                escaped = False
+            ElseIf inQuotes AndAlso simbol = "\"c Then
+                escaped = True
+            ElseIf simbol = Chr(34) Then
+                inQuotes = Not inQuotes
+            End If
             Select Case simbol
                 Case "{"
-                    q += 1
+                    If Not inQuotes Then q += 1
                 Case "}"
+                    If inQuotes Then Exit Select
                     q -= 1
                     flgClose = True
                     ' At depth -1 the general append below no longer runs, so the closing brace of
@@ -94,8 +104,21 @@ Public Class Cls_JsonParserQUASAREN
         Dim temp As New TempProperties
         ' Only the space character is treated as whitespace. Tabs and line breaks reach the
         ' other-character handler and become part of names or values.
+        Dim экранировано As Boolean = False
         For Each simbol As String In strJson
             '-----------------------------------------------------------------------------------------------------
+            If экранировано Then
+                экранировано = False
+                Анализировать_ДругойСимвол(temp, simbol)
+                Continue For
+            End If
+            If temp.кавычкиОткрыты Then
+                If simbol = "\" Then экранировано = True
+                If simbol = "{" OrElse simbol = "}" OrElse simbol = "[" OrElse simbol = "]" OrElse simbol = "\" Then
+                    Анализировать_ДругойСимвол(temp, simbol)
+                    Continue For
+                End If
+            End If
             Select Case simbol
                 Case "{"
                     Анализировать_ОткрывающаяФигурнаяСкобка(temp)
@@ -202,15 +225,31 @@ Public Class Cls_JsonParserQUASAREN
     End Sub
 
     ''' <summary>
-    ''' Splits on every comma and keys the parts by position: "a,b" gives {0:"a",1:"b"}, and ""
-    ''' gives {0:""}.
+    ''' Splits on commas outside quotes, drops the quotes around items and keys the parts by
+    ''' position: "a,b" gives {0:"a",1:"b"}, and "" gives {0:""}.
     ''' </summary>
     Private Function ПолучитьПеречислениеИзСтроки(ByVal строка As String) As Dictionary(Of Integer, String)
-        Dim arEn As String() = Split(строка, ",")
         Dim enDubl As New Dictionary(Of Integer, String)
-        For i = 0 To arEn.Count - 1
-            enDubl.Add(i, arEn(i))
+        Dim элемент As New Text.StringBuilder
+        Dim вКавычках As Boolean = False
+        Dim экранировано As Boolean = False
+        For Each c As Char In строка
+            If экранировано Then
+                элемент.Append(c)
+                экранировано = False
+            ElseIf вКавычках AndAlso c = "\"c Then
+                элемент.Append(c)
+                экранировано = True
+            ElseIf c = Chr(34) Then
+                вКавычках = Not вКавычках
+            ElseIf c = ","c AndAlso Not вКавычках Then
+                enDubl.Add(enDubl.Count, элемент.ToString)
+                элемент.Clear()
+            Else
+                элемент.Append(c)
+            End If
         Next
+        enDubl.Add(enDubl.Count, элемент.ToString)
         Return enDubl
     End Function
 
@@ -320,8 +359,8 @@ Public Class Cls_JsonParserQUASAREN
     End Sub
 
     ''' <summary>
-    ''' Quote characters toggle the quoted state. At level 0 the quotes themselves are dropped.
-    ''' Nested text and object lists keep them, so the later parse sees the same structure.
+    ''' Quote characters toggle the quoted state. At level 0 the quotes themselves are dropped
+    ''' outside lists. Nested text and lists keep them, so the later parse sees the same structure.
     ''' </summary>
     Private Sub Анализировать_Кавычки(ByRef temp As TempProperties)
         '-----------------------------------------------------------------------------------------------------
@@ -335,7 +374,7 @@ Public Class Cls_JsonParserQUASAREN
                 ' one would never pass the length check there, so it is stored here as soon as its
                 ' closing quote arrives.
                 If temp.чтоНабираем = Набираем.ЗначениеОбъекта Then
-                    If temp.значениеОбъекта.ToString = "" Then
+                    If temp.значениеОбъекта.ToString = "" AndAlso temp.открытоКвадратныхСкобок = 0 Then
                         '-----------------------------------------------------------------------------------------------------
                         ' Если значение объекта пустое - добавляем кортеж
                         temp.jsonObj.Кортежи.Add(temp.имяОбъекта.ToString, temp.значениеОбъекта.ToString)
@@ -349,7 +388,7 @@ Public Class Cls_JsonParserQUASAREN
             '-----------------------------------------------------------------------------------------------------
         End If
         '-----------------------------------------------------------------------------------------------------
-        If temp.уровеньОбъекта > 0 Or temp.типОбъекта = Тип.ПеречислениеОбъектов Then
+        If temp.уровеньОбъекта > 0 Or temp.типОбъекта = Тип.ПеречислениеОбъектов Or temp.типОбъекта = Тип.Перечисление Then
             temp.значениеОбъекта.Append(Chr(34))
             Exit Sub
         End If
