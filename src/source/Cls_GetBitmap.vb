@@ -143,7 +143,9 @@ Public Class Cls_GetBitmap
         ElseIf NotExistsPics.Contains(filename) Then
             fileExist = False
         Else
-            res = cls.GetBitmapFromArch(LibsPath, PictureFilesArch, filename, fileExist, MyKey)
+            Dim fileNotExists As Boolean
+            res = cls.GetBitmapFromArch(LibsPath, PictureFilesArch, filename, fileNotExists, MyKey)
+            fileExist = Not fileNotExists
             If fileExist Then
                 ' A separate copy is cached, so disposing the returned bitmap leaves the cache
                 ' intact. Misses are remembered so the pack is not searched for them again.

@@ -16,7 +16,9 @@ Public Class Cls_GetMyFile
 
         Dim cls As New Cls_TelridexDataPack_Late_Binding
 
-        Dim res As IO.MemoryStream = cls.GetFileStreamFromArch(LibsPath, PictureFilesArch, filename, fileExist, MyKey)
+        Dim fileNotExists As Boolean
+        Dim res As IO.MemoryStream = cls.GetFileStreamFromArch(LibsPath, PictureFilesArch, filename, fileNotExists, MyKey)
+        fileExist = Not fileNotExists
 
         Return res.ToArray
 

@@ -54,6 +54,7 @@ Public Class Cls_TelridexDataPack_Late_Binding
 
         Dim returnValue As Bitmap
         returnValue = CType(method.Invoke(instance, args), Bitmap)
+        fileNotExists = CBool(args(2))
         Return returnValue
     End Function
     Public Function GetFileStreamFromBinaryArch(путьЛибы As String, arch As Byte(), fileName As String, Optional ByRef fileNotExists As Boolean = True, Optional passKey As String = "") As MemoryStream
@@ -76,6 +77,7 @@ Public Class Cls_TelridexDataPack_Late_Binding
 
         Dim returnValue As MemoryStream
         returnValue = CType(method.Invoke(instance, args), MemoryStream)
+        fileNotExists = CBool(args(2))
         Return returnValue
     End Function
     Public Function GetFileStreamFromArch(путьЛибы As String, arch As String, fileName As String, Optional ByRef fileNotExists As Boolean = True, Optional passKey As String = "") As MemoryStream
@@ -97,6 +99,7 @@ Public Class Cls_TelridexDataPack_Late_Binding
 
         Dim returnValue As MemoryStream
         returnValue = CType(method.Invoke(instance, args), MemoryStream)
+        fileNotExists = CBool(args(2))
         Return returnValue
     End Function
     Public Function GetPicturesByList(путьЛибы As String, arch As String, files As List(Of String), ByRef notExists As List(Of String), Optional passKey As String = "") As Dictionary(Of String, Bitmap)
