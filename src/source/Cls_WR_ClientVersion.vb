@@ -82,6 +82,7 @@ Public Class Cls_WR_ClientVersion
             Return _TwoDots
         End Get
         Set(value As String)
+            _TwoDots = ""
             Dim DotCount As Integer = 0
             For n As Integer = 0 To value.Count - 1 'добираем символы до второй точки
                 Dim cell As String = value(n)
