@@ -233,15 +233,15 @@ Public Class Cls_WR_GamerVehicle
         Return ПолучитьЧисло("spotted")
     End Function
     ''' <summary>
-    ''' Dots are swapped for commas before parsing with the current culture. So "3.46" becomes 3.5
-    ''' only where the comma is the decimal separator.
+    ''' Dots are swapped for the current culture's decimal separator before parsing with that
+    ''' culture. So "3.46" becomes 3.5 whatever the decimal separator is.
     ''' </summary>
     Function Получить_ПродолжительностьСтанаПоПротивникам() As Double
         ''SourceTag: "stunDuration"
         Dim stunDuration As Double = 0
         Dim strStunDuration = "stunDuration"
         If Tags.ContainsKey(strStunDuration) Then
-            strStunDuration = Replace(Tags(strStunDuration), ".", ",")
+            strStunDuration = Replace(Tags(strStunDuration), ".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             stunDuration = Math.Round(Convert.ToDouble(strStunDuration), 1)
         End If
         Return stunDuration
