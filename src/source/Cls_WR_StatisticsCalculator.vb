@@ -372,9 +372,9 @@ Public Class Cls_WR_StatisticsCalculator
         If Wn8ДаннымиДляПеределки = -1 Then Return Wn8ДаннымиДляПеределки
 
         Dim ОжидаемоеЗначение = ДанныеСтаты.ПолучитьЗначениеWN8(Wn8ДаннымиДляПеределки, ПолучитьИндекс_wn8_заголовка_ПоТипу(типЗначения))
-        ' The conversion to the Double return type follows the current culture, so this expects a
-        ' comma decimal separator: "1234.5" becomes "1234,5".
-        Return Replace(ОжидаемоеЗначение, ".", ",")
+        ' The value is read with the invariant culture, so the dot decimal separator in "1234.5"
+        ' is kept whatever the current culture is.
+        Return Convert.ToDouble(ОжидаемоеЗначение, Globalization.CultureInfo.InvariantCulture)
     End Function
     Private Function РассчитатьРейтингEFF(TIER As Double, damage_dealt As Double, frags As Double, spotted As Double, capture_points As Double, dropped_capture_points As Double, battles As Double) As Double
         Try
@@ -440,7 +440,7 @@ Public Class Cls_WR_StatisticsCalculator
         'пересчет секунд в вг в локальное время
         Dim времяWG = DateAdd(DateInterval.Second, Convert.ToInt64(интервал), базовоеВремя)
 
-        Return времяWG
+        Return времяWG.ToLocalTime()
     End Function
 
     'расчет ЕФФ для отдельных тесов
@@ -589,13 +589,13 @@ Public Class Cls_WR_StatisticsCalculator
         End Select
     End Function
     Public Function SetWINcolor(рейтинг As String) As Color
-        Dim int_ретинг As Integer
+        Dim int_ретинг As Double
         Try
-            int_ретинг = CType(рейтинг, Integer)
+            int_ретинг = CType(рейтинг, Double)
         Catch ex As Exception
             int_ретинг = 0
         End Try
-        ' The win rate is compared as a whole number, so 47 lands in col_2_bad because 47 > 46.37
+        ' The win rate is compared with its fraction, so 47 lands in col_2_bad because 47 > 46.37
         ' but not > 49.18. A rate of 0 or below matches no case.
         Select Case int_ретинг
             Case Is > WIN_6_unique
@@ -638,7 +638,7 @@ Public Class Cls_WR_StatisticsCalculator
     Private Property EFF_6_unique As Integer = 1882
 
     ''' <summary>
-    ''' These are percentages compared against the Integer from SetWINcolor.
+    ''' These are percentages compared against the value from SetWINcolor.
     ''' </summary>
     Private Property WIN_1_very_bad As Double = 0
     Private Property WIN_2_bad As Double = 46.37
