@@ -101,6 +101,7 @@ Public Class Cls_РисованиеИнтерфейса
                     g.DrawImage(textureImage, r%, t%, w%, h%)
                 End Using
             End Using
+            texture.Dispose()
         Next
 
         СлойОбъектовПоСтрокеОбъектов = миникарта
@@ -151,6 +152,7 @@ Public Class Cls_РисованиеИнтерфейса
         ' The frame goes last so it covers the map, grid and objects.
         gm1.DrawImage(m2, 0, 0, m2.Width, m2.Height)
 
+        gm1.Dispose()
         Return миникарта_выходная_картинка
     End Function
 
@@ -544,7 +546,9 @@ Public Class Cls_РисованиеИнтерфейса
                             ' because items come in the order of АчивкиСправа. The ribbon is 15 px
                             ' left of and 10 px above the medal, and 97x87 against the medal's
                             ' 67x71.
-                            g0.DrawImage(New Bitmap(ОбщиеУкарашивательства.FromSource("ui_main_ribbon_for_medal.png")), координатаХ% - 15, 121, 97, 87)
+                            Using im As Bitmap = New Bitmap(ОбщиеУкарашивательства.FromSource("ui_main_ribbon_for_medal.png"))
+                                g0.DrawImage(im, координатаХ% - 15, 121, 97, 87)
+                            End Using
                         End If
 
                         Dim АдресАчивки$ = ThisReplay.Arena.Gamers(ThisReplay.Author.BattleId).Achievments(ачивкиСправаКоллекция(й)).PictNorm
@@ -639,7 +643,10 @@ Public Class Cls_РисованиеИнтерфейса
                     g0.DrawImage(m3_пленка, 0, 0, m3_пленка.Width, m3_пленка.Height)
             End Select
         Else
+            g0.Dispose()
+            output.Dispose()
             output = New Bitmap(Объекты.FromSource(ИмяФайлаРисунка & ".png"))
+            g0 = Graphics.FromImage(output)
         End If
 
         '#L получили инструменты рисования размера картинки
@@ -1135,9 +1142,9 @@ Public Class Cls_РисованиеИнтерфейса
         '-----В режиме Лф используем старую разметку
 
         Dim СтрокаОбъектов = ThisReplay.Arena.MapPrefs.СтрокаОбъектов
-        ' With no object string the map image is drawn a second time at the same place.
+        ' With no object string the pre-drawn layer image is drawn over the map at the same place.
         If СтрокаОбъектов = "" Then
-            Dim m4 As Bitmap = Объекты.FromSource(ThisReplay.Arena.MapPrefs.ФайлИзображенияКарты, найдено)
+            Dim m4 As Bitmap = Объекты.FromSource(ThisReplay.Arena.MapPrefs.ФайлИзображенияСлоя, найдено)
             If найдено Then
                 g0.DrawImage(m4, 207, 12, m4.Width, m4.Height)
             End If
@@ -1803,6 +1810,7 @@ Public Class Cls_РисованиеИнтерфейса
                 Else
                     gm.DrawString(сфотографированноеимя, Шрифт11, ШрифтЦифры, стартХ_Имя_ИгрокаЖелт, 7)
                 End If
+                gm.Dispose()
 
                 '-------Конец добавления новой строчки
                 Using gКартинка = Graphics.FromImage(m)
@@ -2261,6 +2269,9 @@ Public Class Cls_РисованиеИнтерфейса
 
         'Вставляем подпись
         изображение.DrawString(подпись, Шрифт_подписи_кит38, ЦветПодписей, x + 2, y + 29)
+        Шрифт_Надписи_крупный.Dispose()
+        ЦветНадписей.Dispose()
+        ЦветПодписей.Dispose()
     End Sub
 
     ''' <summary>
@@ -2807,16 +2818,19 @@ Public Class Cls_РисованиеИнтерфейса
         ' table is drawn at (5,1) and a 1 px border goes around it; anything below that height is
         ' cut off.
         Dim m1 As New Bitmap(603, высота + межстрочный)
-        Graphics.FromImage(m1).FillRectangle(кистьФона, 0, 0, m1.Width, m1.Height)
-        Graphics.FromImage(m1).DrawImage(m, 5, 1, m.Width, m.Height)
+        Dim gКайма As Graphics = Graphics.FromImage(m1)
+        gКайма.FillRectangle(кистьФона, 0, 0, m1.Width, m1.Height)
+        gКайма.DrawImage(m, 5, 1, m.Width, m.Height)
         Dim ЦветКайм = Color.FromArgb(60, 58, 48)
         Dim ширина% = m1.Width
         Dim длинна% = m1.Height
         Dim ЦветКисточки = New SolidBrush(ЦветКайм)
-        Graphics.FromImage(m1).FillRectangle(ЦветКисточки, 0, 0, 1, длинна)
-        Graphics.FromImage(m1).FillRectangle(ЦветКисточки, 0, 0, ширина, 1)
-        Graphics.FromImage(m1).FillRectangle(ЦветКисточки, ширина - 1, 0, 1, длинна)
-        Graphics.FromImage(m1).FillRectangle(ЦветКисточки, 0, длинна - 1, ширина, длинна)
+        gКайма.FillRectangle(ЦветКисточки, 0, 0, 1, длинна)
+        gКайма.FillRectangle(ЦветКисточки, 0, 0, ширина, 1)
+        gКайма.FillRectangle(ЦветКисточки, ширина - 1, 0, 1, длинна)
+        gКайма.FillRectangle(ЦветКисточки, 0, длинна - 1, ширина, длинна)
+        gКайма.Dispose()
+        g.Dispose()
         Return m1
     End Function
 
