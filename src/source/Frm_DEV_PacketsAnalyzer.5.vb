@@ -225,6 +225,7 @@ Partial Public Class frm_DEV_PacketsAnalyzer
         Dim p As String = IO.Path.Combine(Application.StartupPath, "4 ViewedFrontMap.png")
         Dim png As Bitmap = New Bitmap(PictureBox_PacketsMap.Image)
         png.Save(p, System.Drawing.Imaging.ImageFormat.Png)
+        png.Dispose()
     End Sub
 
     Public Sub ПоказатьКартуПакетов()
@@ -307,11 +308,14 @@ Partial Public Class frm_DEV_PacketsAnalyzer
             ' red highlight rows, which the timer lays over the back map.
             If ThisReplayOK Then
                 If AreaOK Then
-                    g.DrawLine(New Pen(podsvetColor), padding, y, x_end, y) 'горизонт черта пакета
+                    Using podsvetPen As New Pen(podsvetColor)
+                        g.DrawLine(podsvetPen, padding, y, x_end, y) 'горизонт черта пакета
+                    End Using
                 End If
             Else
-                g.DrawLine(New Pen(lineColor), padding, y, x_end, y) 'горизонт черта пакета
+                g.DrawLine(currentPen, padding, y, x_end, y) 'горизонт черта пакета
             End If
+            currentPen.Dispose()
         Next
 
         If Not ThisReplayOK Then ThisReplayMap.AddBackMap(New Bitmap(AllPackMap))
@@ -348,7 +352,9 @@ Partial Public Class frm_DEV_PacketsAnalyzer
                         Dim y As Integer = currPaket + offset
                         Dim x_end As Integer = padding + podsvetLen
 
-                        g.DrawLine(New Pen(podsvetColor), padding, y, x_end, y) 'горизонт черта пакета
+                        Using podsvetPen As New Pen(podsvetColor)
+                            g.DrawLine(podsvetPen, padding, y, x_end, y) 'горизонт черта пакета
+                        End Using
                     Next
                 Next
             End If
@@ -382,7 +388,7 @@ Partial Public Class frm_DEV_PacketsAnalyzer
                         PictureBox_PacketsMap.Image = Nothing
                     Case OK
                         If Not ThisReplayMap.FrontMapIsShowed Then
-                            Dim b As New Bitmap(ThisReplayMap.GetBackMap)
+                            Dim b As Bitmap = ThisReplayMap.GetBackMap
 
                             Using grfx As Graphics = Graphics.FromImage(b)
                                 Using t As Bitmap = New Bitmap(ThisReplayMap.GetFrontMap)
@@ -390,7 +396,9 @@ Partial Public Class frm_DEV_PacketsAnalyzer
                                 End Using
                             End Using
 
+                            Dim oldImage As Image = PictureBox_PacketsMap.Image
                             PictureBox_PacketsMap.Image = b
+                            If oldImage IsNot Nothing Then oldImage.Dispose()
                             ПодсветитьПакет()
                         End If
                 End Select
@@ -431,7 +439,7 @@ Partial Public Class frm_DEV_PacketsAnalyzer
         ' 1000 + 5 = 255. An empty packet list makes the conversion throw OverflowException.
         Dim y_NextLeng As Integer = (current / All * 1000) + 5 'c 10 пикселям*100 = вся картинка
 
-        Dim CombineMap As Bitmap = New Bitmap(ThisReplayMap.GetBackMap)
+        Dim CombineMap As Bitmap = ThisReplayMap.GetBackMap
 
         Using grfx As Graphics = Graphics.FromImage(CombineMap)
             Using t As Bitmap = New Bitmap(ThisReplayMap.GetFrontMap)
@@ -467,15 +475,19 @@ Partial Public Class frm_DEV_PacketsAnalyzer
         Dim lenStr As String = "Тип: " & LoadedPacket.type & "    Байтов: " & (LoadedPacket.currentPacket.Count - 8) & "    Время: " & LoadedPacket.time - PacketsCollectionInfo.StartBattleCorrector
         ' Four yellow copies offset by 1 px under a black copy give the text an outline, so it
         ' stays readable over both white and red rows.
-        g.DrawString(lenStr, defaultFont, New SolidBrush(Color.Yellow), x_TextEnd, TypeText_y + 1)
-        g.DrawString(lenStr, defaultFont, New SolidBrush(Color.Yellow), x_TextEnd, TypeText_y - 1)
-        g.DrawString(lenStr, defaultFont, New SolidBrush(Color.Yellow), x_TextEnd - 1, TypeText_y)
-        g.DrawString(lenStr, defaultFont, New SolidBrush(Color.Yellow), x_TextEnd + 1, TypeText_y)
-        g.DrawString(lenStr, defaultFont, New SolidBrush(Color.Black), x_TextEnd, TypeText_y)
+        g.DrawString(lenStr, defaultFont, Brushes.Yellow, x_TextEnd, TypeText_y + 1)
+        g.DrawString(lenStr, defaultFont, Brushes.Yellow, x_TextEnd, TypeText_y - 1)
+        g.DrawString(lenStr, defaultFont, Brushes.Yellow, x_TextEnd - 1, TypeText_y)
+        g.DrawString(lenStr, defaultFont, Brushes.Yellow, x_TextEnd + 1, TypeText_y)
+        g.DrawString(lenStr, defaultFont, Brushes.Black, x_TextEnd, TypeText_y)
+        defaultFont.Dispose()
 
         НарисоватьСоседниеПакеты(g)
+        g.Dispose()
 
+        Dim oldImage As Image = PictureBox_PacketsMap.Image
         PictureBox_PacketsMap.Image = CombineMap
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
     Public Sub НарисоватьСоседниеПакеты(ByRef изображение As Graphics)
