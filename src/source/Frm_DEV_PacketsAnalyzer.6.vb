@@ -15,24 +15,26 @@ Partial Public Class frm_DEV_PacketsAnalyzer
 
                 gfx.DrawImage(пикча, 0, 0, pictW, pictH)
 
+                Using тикПеро = New Pen(Color.FromArgb(76, 255, 0))
                 ' Minor ticks every 10 px from x = 6 (6, 16 … 646), 3 px long at the top (y 3–5)
                 ' and bottom (y 1005–1007).
                 For x = 6 To 649 Step 10
-                    gfx.DrawLine(New Pen(Color.FromArgb(76, 255, 0)), x, 3, x, 5)
-                    gfx.DrawLine(New Pen(Color.FromArgb(76, 255, 0)), x, 1005, x, 1007)
+                    gfx.DrawLine(тикПеро, x, 3, x, 5)
+                    gfx.DrawLine(тикПеро, x, 1005, x, 1007)
                 Next
 
                 ' Every fourth tick (6, 46 … 646) is redrawn over the minor one, 3 px wide (x−1 to
                 ' x+1) and 4 px long.
                 For x = 6 To 649 Step 40
-                    gfx.DrawLine(New Pen(Color.FromArgb(76, 255, 0)), x, 2, x, 5)
-                    gfx.DrawLine(New Pen(Color.FromArgb(76, 255, 0)), x + 1, 2, x + 1, 5)
-                    gfx.DrawLine(New Pen(Color.FromArgb(76, 255, 0)), x - 1, 2, x - 1, 5)
+                    gfx.DrawLine(тикПеро, x, 2, x, 5)
+                    gfx.DrawLine(тикПеро, x + 1, 2, x + 1, 5)
+                    gfx.DrawLine(тикПеро, x - 1, 2, x - 1, 5)
 
-                    gfx.DrawLine(New Pen(Color.FromArgb(76, 255, 0)), x, 1005, x, 1008)
-                    gfx.DrawLine(New Pen(Color.FromArgb(76, 255, 0)), x + 1, 1005, x + 1, 1008)
-                    gfx.DrawLine(New Pen(Color.FromArgb(76, 255, 0)), x - 1, 1005, x - 1, 1008)
+                    gfx.DrawLine(тикПеро, x, 1005, x, 1008)
+                    gfx.DrawLine(тикПеро, x + 1, 1005, x + 1, 1008)
+                    gfx.DrawLine(тикПеро, x - 1, 1005, x - 1, 1008)
                 Next
+                End Using
             End Using
 
             Return новаяПикча
