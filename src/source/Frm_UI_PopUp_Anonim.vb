@@ -50,6 +50,8 @@ Public Class Frm_UI_PopUp_Anonim
         ' Width is the wider row plus 2 px, with the measured sizes converted to Integer.
         widthOfLocTextSumBiggest += 2
 
+        gr.Dispose()
+        bm.Dispose()
         bm = New Bitmap(widthOfLocTextSumBiggest, heightOfLocTextSum)
         gr = Graphics.FromImage(bm)
 
@@ -61,7 +63,15 @@ Public Class Frm_UI_PopUp_Anonim
         gr.DrawString(realNicName_82, normalFont, darkGray_Brush, 5, 10 + thisBatleNicName_82SizeF.Height)
         gr.DrawString(realNicName_83, boldFont, darkGray_Brush, realNicName_82SizeF.Width - 4, 10 + thisBatleNicName_82SizeF.Height)
 
+        gr.Dispose()
+        white_Brush.Dispose()
+        darkGray_Brush.Dispose()
+        normalFont.Dispose()
+        boldFont.Dispose()
+
+        Dim oldImage = Me.BackgroundImage
         Me.BackgroundImage = bm
+        If oldImage IsNot Nothing AndAlso oldImage IsNot bm Then oldImage.Dispose()
 
         ' With no border, the whole form takes the bitmap's size, so longer nicknames widen the
         ' popup.
