@@ -38,6 +38,7 @@ Module БД
                 Return True
             Catch ex As Exception
                 MsgBox("Ошибка: " & ex.ToString, MsgBoxStyle.Exclamation)
+                подключение_кБазе.Close()
                 Return False
             End Try
         ElseIf Len(базаДанных) = 0 Then
@@ -69,6 +70,7 @@ Module БД
         While читалка.Read
             массив.Add(читалка.Item(0).ToString)
         End While
+        читалка.Close()
         комманда.Dispose()
 
         If массив.Count > 0 Then
