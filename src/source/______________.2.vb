@@ -176,7 +176,7 @@ Module Mod_ОбщиеПроцедуры
 
             Dim hash As System.Security.Cryptography.MD5 = Security.Cryptography.MD5.Create()
 
-            Dim s As IO.FileStream
+            Dim s As IO.FileStream = Nothing
             Dim reader As BinaryReader
             Dim allBytes(), hashValue() As Byte
 
@@ -206,6 +206,7 @@ Module Mod_ОбщиеПроцедуры
                     Next
 
                 Catch ex As Exception
+                    If s IsNot Nothing Then s.Close()
                     Return "1"
 
                 End Try
@@ -265,7 +266,7 @@ Module Mod_ОбщиеПроцедуры
 
         For n = 0 To Collecction.Count - 1
             l = Mid(Collecction(n).Value, 3)
-            ValSt = Long.Parse(l, Globalization.NumberStyles.HexNumber)
+            If Not Integer.TryParse(l, Globalization.NumberStyles.HexNumber, Nothing, ValSt) Then ValSt = 0
 
 
             If ValSt > 0 And ValSt < 65290 Then
