@@ -207,10 +207,13 @@ Module Mod_Глобальный
         Dim cbm As Cls_GetBitmap = New Cls_GetBitmap
         Dim OK As Boolean
 
-        Dim b As Bitmap = New Bitmap(cbm.FromSource("ui_commonResult_bob2020_blogger" & blogerCode & ".png", OK))
+        Dim src As Image = cbm.FromSource("ui_commonResult_bob2020_blogger" & blogerCode & ".png", OK)
+        Dim b As Bitmap = New Bitmap(src)
+        src.Dispose()
         If OK Then
             Return b
         Else
+            b.Dispose()
             Return New Bitmap(118, 220)
         End If
 
@@ -223,10 +226,13 @@ Module Mod_Глобальный
         Dim cbm As Cls_GetBitmap = New Cls_GetBitmap
         Dim OK As Boolean
 
-        Dim b As Bitmap = New Bitmap(cbm.FromSource("ui_commonResult_bob2021_blogger" & blogerCode & ".png", OK))
+        Dim src As Image = cbm.FromSource("ui_commonResult_bob2021_blogger" & blogerCode & ".png", OK)
+        Dim b As Bitmap = New Bitmap(src)
+        src.Dispose()
         If OK Then
             Return b
         Else
+            b.Dispose()
             Return New Bitmap(118, 220)
         End If
 
