@@ -11,7 +11,7 @@ Public Class cls_БД_сканированныхРеплеев
 
     Private замер_0, замер_1, замер_2, замер_3, замер_4, замер_5, замер_6 As Long
 
-    Public Declare Function GetTickCount Lib "kernel32" Alias "GetTickCount" () As Long
+    Public Declare Function GetTickCount Lib "kernel32" Alias "GetTickCount64" () As Long
 
     Private replays_boolean_names() As String
     Private replays_integer_names() As String
@@ -229,14 +229,15 @@ Public Class cls_БД_сканированныхРеплеев
         End If
 
 L0:     Try
-            Dim command As New OleDbCommand("SELECT COUNT(*) FROM [replays] WHERE [md5] = ?", подключение_кБазе)
-            command.Parameters.AddWithValue("?", md5 & "")
-            Dim reader As OleDbDataReader = command.ExecuteReader
             Dim kolvo As String = ""
-            If reader.Read Then
-                kolvo = reader.Item(0).ToString
-            End If
-            command.Dispose()
+            Using command As New OleDbCommand("SELECT COUNT(*) FROM [replays] WHERE [md5] = ?", подключение_кБазе)
+                command.Parameters.AddWithValue("?", md5 & "")
+                Using reader As OleDbDataReader = command.ExecuteReader
+                    If reader.Read Then
+                        kolvo = reader.Item(0).ToString
+                    End If
+                End Using
+            End Using
 
             ' A count other than 0 or 1, such as 2 for duplicate md5 rows, falls through to False.
             If kolvo = "1" Then
@@ -271,6 +272,7 @@ L0:     Try
             kolvo = reader.Item(0).ToString
         End If
 
+        reader.Close()
         command.Dispose()
 
         If kolvo = "1" Then
@@ -294,6 +296,7 @@ L0:     Try
         If reader.Read Then
             kod = reader.Item(0).ToString
         End If
+        reader.Close()
         command.Dispose()
 
         Return CInt(kod)
@@ -311,6 +314,7 @@ L0:     Try
         If reader.Read Then
             webLink = reader.Item(0).ToString
         End If
+        reader.Close()
         command.Dispose()
 
         Return webLink
@@ -325,6 +329,7 @@ L0:     Try
         If reader.Read Then
             localLink = reader.Item(0).ToString
         End If
+        reader.Close()
         command.Dispose()
 
         Return localLink
@@ -360,6 +365,7 @@ L0:     Try
             coll.Add(ПутьБД() & reader.Item(0).ToString)
         End While
 
+        reader.Close()
         command.Dispose()
 
         Return coll
@@ -380,6 +386,7 @@ L0:     Try
             coll.Add(reader.Item(0).ToString)
         End While
 
+        reader.Close()
         command.Dispose()
 
         Return coll
@@ -403,6 +410,8 @@ L0:     Try
             coll.Add(ПутьБД() & reader.Item(0).ToString)
         End While
 
+        reader.Close()
+        command.Dispose()
         имяТаблицы = "ОШИБКА СКАНИРОВАНИЯ - неизвестный кластер"
         command = New OleDbCommand("SELECT DISTINCT [" & имяСтолбца & "] FROM [" & имяТаблицы & "] ORDER BY [" & имяСтолбца & "]", БД.подключение_кБазе)
         reader = command.ExecuteReader
@@ -411,6 +420,7 @@ L0:     Try
             coll.Add(ПутьБД() & reader.Item(0).ToString)
         End While
 
+        reader.Close()
         command.Dispose()
 
         Return coll
@@ -429,6 +439,7 @@ L0:     Try
             coll.Add(reader.Item(0).ToString)
         End While
 
+        reader.Close()
         command.Dispose()
 
         Return coll
@@ -446,6 +457,7 @@ L1:     On Error GoTo L0
         If читалка.Read Then
             результат = читалка.Item(0).ToString
         End If
+        читалка.Close()
         команда.Dispose()
 
         Return результат
