@@ -18,6 +18,8 @@ Public Class cls_БД_объектовСлоёвКарт
             БД_объектов.подключение_к_бд_объектов.Open()
         End If
 
+        Dim повторено As Boolean = False
+
 START:  ' Проверяем существует ли такой ключ в базе
 
         Try
@@ -28,6 +30,7 @@ START:  ' Проверяем существует ли такой ключ в б
             If listReader_Test.Read Then
                 ПрочитанныеДанныеИзБазы = listReader_Test.Item(0).ToString
             End If
+            listReader_Test.Close()
             listCmd_Test.Dispose()
 
             ' COUNT(*) comes back as text, so "1" and "0" are compared as strings.
@@ -38,18 +41,20 @@ START:  ' Проверяем существует ли такой ключ в б
                 Case "0"
                     ' Ключа нет в базе
                     Return False
-                ' A count above 1 means duplicate keys; it falls through to the final Return
-                ' False.
+                ' A count above 1 means duplicate keys; the key is then reported as present.
                 Case Else
                     ' Выбирается сразу колличество строк с таким ключом. 
                     ' Теоретически их должно быть ноль или одна. 
                     ' Если выбрался ключ больше единицы, значит что-то пошло не так, и в базе скопились дубликаты
+                    If Val(ПрочитанныеДанныеИзБазы) > 1 Then Return True
             End Select
 
         Catch ex As Exception
             ' Any error shows the message, closes the connection, waits one second, reopens it and
-            ' runs the query again from START, with no limit on attempts.
+            ' runs the query again from START once; a second error is rethrown.
             MsgBox("Ошибка!" & vbNewLine & ex.ToString)
+            If повторено Then Throw
+            повторено = True
             БД_объектов.подключение_к_бд_объектов.Close()
             System.Threading.Thread.Sleep(1000)
             БД_объектов.подключение_к_бд_объектов.Open()
@@ -119,6 +124,7 @@ START:  ' Проверяем существует ли такой ключ в б
         If listReader_Test.Read Then
             ПрочитанныеДанныеИзБазы = listReader_Test.Item(0).ToString
         End If
+        listReader_Test.Close()
         listCmd_Test.Dispose()
 
         ' An empty string comes back both when the key is missing and when the column is NULL,
