@@ -33,12 +33,15 @@ Public Class frm_DEV_DoScreenshot
         Dim screens = System.Windows.Forms.Screen.AllScreens()
         Dim monitorHeight = screens(0).WorkingArea().Height() ' - верхняя видимая область рабочего стола
         ' Side = first screen's working-area height minus Y, e.g. 1040 - 140 = 900. A click at or
-        ' below that height gives zero or less, and the Bitmap constructor throws.
+        ' below that height gives zero or less, and no shot is taken.
         Dim высотаКадра = monitorHeight - yBegin ' yBegin - отступ сверху начала игрового поля
+        If высотаКадра <= 0 Then Return
         Dim g As Graphics = Me.CreateGraphics
         Dim bmp As New Bitmap(высотаКадра, высотаКадра)
+        g.Dispose()
         g = Graphics.FromImage(bmp)
         g.CopyFromScreen(xBegin, yBegin, 0, 0, New Size(высотаКадра, высотаКадра))
+        g.Dispose()
 
         ' Any capture size is stretched to 900x900.
         Dim холст As New Bitmap(900, 900)  ' задаём базовый размер холста - вдруг выйдет меньше
@@ -48,7 +51,10 @@ Public Class frm_DEV_DoScreenshot
                 g2.DrawImage(Картинка, 0, 0, 900, 900)
             End Using
         End Using
-        холст = colorProcessing(холст, 2.0F, 2.0F, 2.0F, 1.0F)
+        bmp.Dispose()
+        Dim исходныйХолст As Bitmap = холст
+        холст = colorProcessing(исходныйХолст, 2.0F, 2.0F, 2.0F, 1.0F)
+        исходныйХолст.Dispose()
         s_image.sourceImage = холст
         My.Forms.frm_DEV_MiniMapResearch.Show()
     End Sub
