@@ -77,11 +77,19 @@ Partial Public Class frm_DEV_MiniMapResearch
             End Using
         End Using
 
+        targetImage.Dispose()
+        Dim прежнийФон As Image = PictureBox1.BackgroundImage
+        Dim прежнийСлой As Image = PictureBox1.Image
         PictureBox1.BackgroundImage = nbmp2
         ' Clears the magnifier overlay from the previous display so only the cropped result
         ' remains visible.
         PictureBox1.Image = Nothing 'Show only one Image
+        ОсвободитьПрежнееИзображение(прежнийФон)
+        ОсвободитьПрежнееИзображение(прежнийСлой)
         ПереключитьВидимостьКнопокОбрезки(False)
+    End Sub
+    Private Sub ОсвободитьПрежнееИзображение(img As Image)
+        If img IsNot Nothing AndAlso img IsNot s_image.sourceImage Then img.Dispose()
     End Sub
     ''' <summary>
     ''' Redraws the preview. The background is a copy of the source with red outside the crop. The
@@ -249,6 +257,12 @@ Partial Public Class frm_DEV_MiniMapResearch
                     g.DrawImage(bmpnew, 290, 400, размерЛупы, размерЛупы)
                 End Using
             End Using
+            targetImage.Dispose()
+            targetImage2.Dispose()
+            targetImage2_2.Dispose()
+            targetImage2_3.Dispose()
+            targetImage3.Dispose()
+            targetImage3_1.Dispose()
         End If
 
 
@@ -362,13 +376,28 @@ Partial Public Class frm_DEV_MiniMapResearch
                     g.DrawImage(bmpnew, 510, 400, размерЛупы, размерЛупы)
                 End Using
             End Using
+            targetImage.Dispose()
+            targetImage2.Dispose()
+            targetImage2_2.Dispose()
+            targetImage2_3.Dispose()
+            targetImage3.Dispose()
+            targetImage3_1.Dispose()
 
 
         End If
 
+        brushRed.Dispose()
+        BrushBlack.Dispose()
+        brushGray.Dispose()
+        pen.Dispose()
+
         ' The shaded copy becomes the background and the magnifier layer is drawn over it.
+        Dim прежнийФон As Image = PictureBox1.BackgroundImage
+        Dim прежнийСлой As Image = PictureBox1.Image
         PictureBox1.BackgroundImage = srcImage
         PictureBox1.Image = nbmp2 'Show all images
+        ОсвободитьПрежнееИзображение(прежнийФон)
+        ОсвободитьПрежнееИзображение(прежнийСлой)
         ПереключитьДоступностьКнопокОбрезки()
     End Sub
     ''' <summary>
