@@ -49,6 +49,7 @@ Partial Public Class frm_DEV_MiniMapResearch
                 g.DrawImage(кадриVano2, 0, 0, 900, 900)
             End Using
         End Using
+        кадрированноеИзображение.Dispose()
 
         СброситьВсеНадписи()
 
@@ -226,6 +227,8 @@ Partial Public Class frm_DEV_MiniMapResearch
                     g.DrawImage(кадриVano2, 0, 0, bit1.Width, bit1.Height)
                 End Using
             End Using
+            g1.Dispose()
+            bit.Dispose()
 
             Dim c1 As Color = Color.LightGray
             кнопка.ForeColor = c1
@@ -276,19 +279,24 @@ Partial Public Class frm_DEV_MiniMapResearch
         Return рез
     End Function
     Public Function ПроцессЗапущен(имяФайла As String) As Boolean
-        Dim objWMIService As System.Management.ManagementObjectSearcher = New System.Management.ManagementObjectSearcher("SELECT * FROM Win32_Process")
-        For Each objItem As System.Management.ManagementObject In objWMIService.Get()
-            ' ExecutablePath can be null for processes whose path WMI does not report. These are
-            ' skipped rather than passed to CStr.
-            If objItem("ExecutablePath") Is Nothing Then Continue For
-            Dim sPathAndFilename As String = CStr(objItem("ExecutablePath"))
-            Dim sFileName As String = Path.GetFileName(sPathAndFilename)
-            ' Only the file name is compared, case-insensitively, so a matching executable in any
-            ' folder counts.
-            If LCase(sFileName) = LCase(имяФайла) Then
-                Return True
-            End If
-        Next
+        Using objWMIService As System.Management.ManagementObjectSearcher = New System.Management.ManagementObjectSearcher("SELECT * FROM Win32_Process")
+            Using objItems As System.Management.ManagementObjectCollection = objWMIService.Get()
+                For Each objItem As System.Management.ManagementObject In objItems
+                    Using objItem
+                        ' ExecutablePath can be null for processes whose path WMI does not report. These are
+                        ' skipped rather than passed to CStr.
+                        If objItem("ExecutablePath") Is Nothing Then Continue For
+                        Dim sPathAndFilename As String = CStr(objItem("ExecutablePath"))
+                        Dim sFileName As String = Path.GetFileName(sPathAndFilename)
+                        ' Only the file name is compared, case-insensitively, so a matching executable in any
+                        ' folder counts.
+                        If LCase(sFileName) = LCase(имяФайла) Then
+                            Return True
+                        End If
+                    End Using
+                Next
+            End Using
+        End Using
         Return False
     End Function
     Public Sub СброситьВсеНадписи()

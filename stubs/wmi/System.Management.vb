@@ -8,6 +8,8 @@
 Namespace System.Management
 
     Public Class ManagementObjectSearcher
+        Implements IDisposable
+
         Private ReadOnly Запрос As String
 
         Public Sub New(queryString As String)
@@ -52,10 +54,13 @@ Namespace System.Management
             End Try
             Return программа
         End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     Public Class ManagementObjectCollection
-        Implements IEnumerable(Of ManagementObject)
+        Implements IEnumerable(Of ManagementObject), IDisposable
 
         Private ReadOnly Объекты As List(Of ManagementObject)
 
@@ -70,9 +75,14 @@ Namespace System.Management
         Private Function GetEnumerator_() As IEnumerator Implements IEnumerable.GetEnumerator
             Return Объекты.GetEnumerator()
         End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     Public Class ManagementObject
+        Implements IDisposable
+
         Private ReadOnly Свойства As Dictionary(Of String, Object)
 
         Friend Sub New(свойства As Dictionary(Of String, Object))
@@ -84,6 +94,9 @@ Namespace System.Management
                 Return Свойства(propertyName)
             End Get
         End Property
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
 End Namespace
