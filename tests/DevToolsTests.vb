@@ -43,6 +43,8 @@ Public Class DevToolsTests
         Dim окно = ЗапуститьПрограмму()
         окно.BeginInvoke(Sub() окно.FrmDEVMiniMapScreenshoterToolStripMenuItem.PerformClick())
         Assert.Equal("Не удается подключить БД объектов карт", ЗакрытьДиалог())
+        ' The form's own closing reads the main window, so it ends before the main window closes.
+        Assert.True(ЖдатьПока(Function() Not форма_frm_DEV_MiniMapScreenshoter_наЭкране))
         окно.Invoke(Sub() окно.Close())
     End Sub
 

@@ -75,6 +75,9 @@ Public Class frm_DEV_MiniMapScreenshoter
 
         If бд_подключилась Then БД_объектов.БД_объектовОтключена()
         UnregisterHotKey(Handle, 100)
+        UnregisterHotKey(Handle, 101)
+        UnregisterHotKey(Handle, 102)
+        UnregisterHotKey(Handle, 103)
         If frm_UI_Main.WindowState = FormWindowState.Minimized Then frm_UI_Main.WindowState = FormWindowState.Normal
 
         If frm_DEV_MiniMapResearch.Visible Then frm_DEV_MiniMapResearch.Close()
@@ -130,6 +133,7 @@ Public Class frm_DEV_MiniMapScreenshoter
 
         gfxScreen.CopyFromScreen(Screen.PrimaryScreen.Bounds.X, Screen.PrimaryScreen.Bounds.Y, 0, 0,
                              Screen.PrimaryScreen.Bounds.Size, CopyPixelOperation.SourceCopy)
+        gfxScreen.Dispose()
 
 
         frm_DEV_DoScreenshot.PictureBox1.Image = bmpScreen
