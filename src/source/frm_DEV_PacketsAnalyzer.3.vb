@@ -381,6 +381,7 @@ Partial Public Class frm_DEV_PacketsAnalyzer
         ' Big-packet navigation wraps around. Example: with 3 big packets, forward from 2 goes to
         ' 0 and back from 0 goes to 2. After a recount the index is -1, so the first forward step
         ' lands on 0.
+        If BigPackets.Count = 0 Then Exit Sub
         Dim следующий As Int32 = 0
         Select Case вперед
             Case False
@@ -587,7 +588,7 @@ Partial Public Class frm_DEV_PacketsAnalyzer
                 'версии выше 10.7.
                 Select Case ThisReplay.ClientVersion.LongDigits
                     ' LongDigits is checked against these thresholds in order. A value of exactly
-                    ' 1070000000000000 matches no case and keeps the start row at 12.
+                    ' 1070000000000000 takes the last case.
                     Case < 91400000000000
                         Dim next_row_number =
                             НайтиНикИзЭтойПозиции(pos:=18)
@@ -596,7 +597,7 @@ Partial Public Class frm_DEV_PacketsAnalyzer
                         Dim next_row_number =
                             НайтиНикИзЭтойПозиции(pos:=22)
                         Row_sled_ProfileName = next_row_number
-                    Case > 1070000000000000
+                    Case >= 1070000000000000
                         Dim pos = НайтиНикИзЭтойПозиции(pos:=22)
 
                         'длина идентификатора бОЯ:
