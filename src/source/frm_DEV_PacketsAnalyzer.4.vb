@@ -25,7 +25,7 @@ Partial Public Class frm_DEV_PacketsAnalyzer
                     Dim len_simv As Integer = VirTable.Rows(nxt + 1).Item(1)
                     Dim fin_nxt As Integer = nxt + 2
                     Dim slovo As String = ""
-                    If LoadedPacket.currentPacketLen > nxt + len_simv Then
+                    If LoadedPacket.currentPacketLen > nxt + 1 + len_simv Then
                         For ii As Integer = nxt + 2 To nxt + 1 + len_simv
                             Dim s As String = ПолучитьИзЭтойСтроки_Char(ii)
                             ' Every tag character must be a letter, digit or punctuation.
@@ -95,6 +95,7 @@ Partial Public Class frm_DEV_PacketsAnalyzer
                         Continue Do
                     End If
                 Case "74"
+                    If LoadedPacket.currentPacketLen < nxt + 5 Then Continue Do
                     VirTable.Rows(nxt).Item(4) = "Значение Int32"
                     nxt += 1
                     VirTable.Rows(nxt).Item(4) = "= " & ИнтерпретироватьКак_Int32(nxt)
@@ -335,11 +336,11 @@ etotNePrism:
             ElseIf ТакойБатлИдЕстьВ_JSON(idStr) Then
                 If Not LoadedPacket.игрокиВПакете.Contains(idStr) Then
                     LoadedPacket.игрокиВПакете.Add(idStr)
-                    ' A position is recorded only for a player who was killed. Other entries stay
-                    ' 0.
+                    ' A position is recorded for every player. A killer is recorded only for a
+                    ' player who was killed.
+                    positions(LoadedPacket.игрокиВПакете.Count - 1) = i
                     If ThisReplay.Arena.Gamers(idStr).Result.УбившиеЭтогоИгрока.Count > 0 Then
                         Dim killer As String = ThisReplay.Arena.Gamers(idStr).Vehicles("0").Results.УничтожившийИгрок
-                        positions(LoadedPacket.игрокиВПакете.Count - 1) = i
                         killers(LoadedPacket.игрокиВПакете.Count - 1) = killer
                     End If
                 End If
