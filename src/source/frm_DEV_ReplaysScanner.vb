@@ -21,7 +21,7 @@ Public Class frm_DEV_ReplaysScanner
     Const MF_BYCOMMAND As Integer = 0
     Const MF_GRAYED As Integer = 1
     Const MF_ENABLED As Integer = 0
-    Public Declare Function GetTickCount Lib "kernel32" () As Long
+    Public Declare Function GetTickCount Lib "kernel32" Alias "GetTickCount64" () As Long
 
     Dim муляжи As String
 
@@ -43,6 +43,11 @@ Public Class frm_DEV_ReplaysScanner
 
     ' Путь к последнему открытому ранее реплею из папки с отсканированными реплеями:
     Private Sub frm_ReplaysScanner_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+        If BW_Сканирование.IsBusy Then
+            BW_Сканирование.WorkerSupportsCancellation = True
+            BW_Сканирование.CancelAsync()
+            сделатьПаузу = False
+        End If
         ' On close, the main form gets the folder of the replay it had when this form opened, if
         ' that folder still exists.
         If Directory.Exists(путьРеплеяГлавнойФормы) Then
@@ -262,6 +267,8 @@ Public Class frm_DEV_ReplaysScanner
                 Threading.Thread.Sleep(100)
             Loop
 
+            If BW_Сканирование.CancellationPending Then Exit For
+
         Next
 
         finishTics = GetTickCount()
@@ -326,6 +333,7 @@ Public Class frm_DEV_ReplaysScanner
     End Function
 
     Private Sub BW_Сканирование_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BW_Сканирование.RunWorkerCompleted
+        If IsDisposed Then Exit Sub
         ЗавершитьСканированиеРеплеев()
     End Sub
 
