@@ -92,7 +92,9 @@ Public Class frm_DEV_СборщикPreferencesXml
         Label1.Text = проводникИнфы.ToString
     End Sub
     Private Sub Button_SaveAnalitic_Click(sender As Object, e As EventArgs) Handles Button_SaveAnalitic.Click
-        Dim бекапфайл As String = System.IO.Path.Combine(путьБекапаБоевогоКлиента, СгенеритьИмяАналитическогоБекапФайла(файлБоевогоКлиента))
+        Dim имяБекапа As String = СгенеритьИмяАналитическогоБекапФайла(файлБоевогоКлиента)
+        If имяБекапа = "" OrElse Not System.IO.File.Exists(файлБоевогоКлиента) Then Return
+        Dim бекапфайл As String = System.IO.Path.Combine(путьБекапаБоевогоКлиента, имяБекапа)
         If Not System.IO.Directory.Exists(путьБекапаБоевогоКлиента) Then
             System.IO.Directory.CreateDirectory(путьБекапаБоевогоКлиента)
         End If
@@ -101,7 +103,9 @@ Public Class frm_DEV_СборщикPreferencesXml
     End Sub
 
     Private Sub Button_SaveBackup_Click(sender As Object, e As EventArgs) Handles Button_SaveBackup.Click
-        Dim бекапфайл As String = System.IO.Path.Combine(путьБекапаБоевогоКлиента, СгенеритьИмяБекапФайла(файлБоевогоКлиента))
+        Dim имяБекапа As String = СгенеритьИмяБекапФайла(файлБоевогоКлиента)
+        If имяБекапа = "" OrElse Not System.IO.File.Exists(файлБоевогоКлиента) Then Return
+        Dim бекапфайл As String = System.IO.Path.Combine(путьБекапаБоевогоКлиента, имяБекапа)
         If Not System.IO.Directory.Exists(путьБекапаБоевогоКлиента) Then
             System.IO.Directory.CreateDirectory(путьБекапаБоевогоКлиента)
         End If
