@@ -148,7 +148,9 @@ Partial Public Class frm_UI_BattleResult
         Dim ОбъектРисованиеИнтерфейса As New Cls_РисованиеИнтерфейса
         ' A new minimap bitmap is built on every call and replaces the previous background image.
         Dim КартинкаМиникарты As Bitmap = ОбъектРисованиеИнтерфейса.ПолучитьМиникарту()
+        Dim ПрежняяКартинка As Image = PictureBox_Routes.BackgroundImage
         PictureBox_Routes.BackgroundImage = КартинкаМиникарты
+        If ПрежняяКартинка IsNot Nothing AndAlso ПрежняяКартинка IsNot КартинкаМиникарты Then ПрежняяКартинка.Dispose()
         PictureBox_Routes.Visible = True
 
         'Меняем высоту линии счёта
