@@ -12,7 +12,7 @@ Partial Public Class frm_UI_BattleResult
 
         Dim TopBitmapWidth = 1280
         Dim bmpTopCaptures As New Bitmap(TopBitmapWidth, 50)
-        Dim g As Graphics = Graphics.FromImage(bmpTopCaptures)
+        Using g As Graphics = Graphics.FromImage(bmpTopCaptures)
         Dim squareDim = 33
         Dim iconSize = 26
         Dim rowMargin = 16
@@ -43,7 +43,7 @@ Partial Public Class frm_UI_BattleResult
         ' Drawn 1360 px wide (1280 + 80) into a 1280 px bitmap, so the right-hand part is clipped.
         Dim topBlackLine = New Bitmap(mySourceReplay.FromSource("ui_commonResult_two_black_lines.png"))
         Using grb = Graphics.FromImage(bmpTopCaptures)
-            Using topLineImage = New Bitmap(topBlackLine)
+            Using src = topBlackLine, topLineImage = New Bitmap(src)
                 grb.DrawImage(topLineImage, 0, 10, tableRowWidth + 80, 31)
             End Using
         End Using
@@ -63,7 +63,7 @@ Partial Public Class frm_UI_BattleResult
         If Not isEpic Then
             Dim iconAtkSEO = New Bitmap(mySourceReplay.FromSource("ui_battleResult_veh_sau_ally.png"))
             Using imgGrSAU = Graphics.FromImage(bmpTopCaptures)
-                Using vehIcon = New Bitmap(iconAtkSEO)
+                Using src = iconAtkSEO, vehIcon = New Bitmap(src)
                     imgGrSAU.DrawImage(vehIcon, colIndent, iconTankOffset, iconSize, squareDim)
                 End Using
             End Using
@@ -79,7 +79,7 @@ Partial Public Class frm_UI_BattleResult
             colIndent += tableIconColWidth
             Dim iconAtkTT = New Bitmap(mySourceReplay.FromSource("ui_battleResult_veh_lt_ally.png"))
             Using imgGrTT = Graphics.FromImage(bmpTopCaptures)
-                Using vehIcon = New Bitmap(iconAtkTT)
+                Using src = iconAtkTT, vehIcon = New Bitmap(src)
                     ' Per-icon y offsets (7 to 12) are hand-tuned so the icons line up visually.
                     imgGrTT.DrawImage(vehIcon, colIndent, 11, iconSize, squareDim)
                 End Using
@@ -93,7 +93,7 @@ Partial Public Class frm_UI_BattleResult
             colIndent += tableIconColWidth
             Dim iconAtkSt = New Bitmap(mySourceReplay.FromSource("ui_battleResult_veh_pt_ally.png"))
             Using imgGrST = Graphics.FromImage(bmpTopCaptures)
-                Using vehIcon = New Bitmap(iconAtkSt)
+                Using src = iconAtkSt, vehIcon = New Bitmap(src)
                     imgGrST.DrawImage(vehIcon, colIndent, 11, iconSize, squareDim)
                 End Using
             End Using
@@ -106,7 +106,7 @@ Partial Public Class frm_UI_BattleResult
             colIndent += tableIconColWidth
             Dim iconAtkPT = New Bitmap(mySourceReplay.FromSource("ui_battleResult_veh_st_ally.png"))
             Using imgGrPT = Graphics.FromImage(bmpTopCaptures)
-                Using vehIcon = New Bitmap(iconAtkPT)
+                Using src = iconAtkPT, vehIcon = New Bitmap(src)
                     imgGrPT.DrawImage(vehIcon, colIndent, 10, iconSize, squareDim)
                 End Using
             End Using
@@ -119,7 +119,7 @@ Partial Public Class frm_UI_BattleResult
             colIndent += tableIconColWidth
             Dim iconAtkTt1 = New Bitmap(mySourceReplay.FromSource("ui_battleResult_veh_tt_ally.png"))
             Using imgGrTT = Graphics.FromImage(bmpTopCaptures)
-                Using vehIcon = New Bitmap(iconAtkTt1)
+                Using src = iconAtkTt1, vehIcon = New Bitmap(src)
                     imgGrTT.DrawImage(vehIcon, colIndent - 5, 7, iconSize, squareDim)
                 End Using
             End Using
@@ -135,7 +135,7 @@ Partial Public Class frm_UI_BattleResult
             colIndent = tableRowColWidth * 5 - 25
             Dim iconDefTt1 = New Bitmap(mySourceReplay.FromSource("ui_battleResult_veh_tt_enemy.png"))
             Using imgGrTT = Graphics.FromImage(bmpTopCaptures)
-                Using vehIcon = New Bitmap(iconDefTt1)
+                Using src = iconDefTt1, vehIcon = New Bitmap(src)
                     imgGrTT.DrawImage(vehIcon, colIndent - 5, 7, iconSize, squareDim)
                 End Using
             End Using
@@ -148,7 +148,7 @@ Partial Public Class frm_UI_BattleResult
             colIndent += tableIconColWidth
             Dim iconDefPT = New Bitmap(mySourceReplay.FromSource("ui_battleResult_veh_st_enemy.png"))
             Using imgGrST = Graphics.FromImage(bmpTopCaptures)
-                Using vehIcon = New Bitmap(iconDefPT)
+                Using src = iconDefPT, vehIcon = New Bitmap(src)
                     imgGrST.DrawImage(vehIcon, colIndent, 10, iconSize, squareDim)
                 End Using
             End Using
@@ -161,7 +161,7 @@ Partial Public Class frm_UI_BattleResult
             colIndent += tableIconColWidth
             Dim iconDefST = New Bitmap(mySourceReplay.FromSource("ui_battleResult_veh_pt_enemy.png"))
             Using imgGrPT = Graphics.FromImage(bmpTopCaptures)
-                Using vehIcon = New Bitmap(iconDefST)
+                Using src = iconDefST, vehIcon = New Bitmap(src)
                     imgGrPT.DrawImage(vehIcon, colIndent, 11, iconSize, squareDim)
                 End Using
             End Using
@@ -174,7 +174,7 @@ Partial Public Class frm_UI_BattleResult
             colIndent += tableIconColWidth
             Dim iconDefPT2 = New Bitmap(mySourceReplay.FromSource("ui_battleResult_veh_lt_enemy.png"))
             Using imgGrLT2 = Graphics.FromImage(bmpTopCaptures)
-                Using vehIcon = New Bitmap(iconDefPT2)
+                Using src = iconDefPT2, vehIcon = New Bitmap(src)
                     imgGrLT2.DrawImage(vehIcon, colIndent, 11, iconSize, squareDim)
                 End Using
             End Using
@@ -188,7 +188,7 @@ Partial Public Class frm_UI_BattleResult
             colIndent += tableIconColWidth
             Dim iconDefSAU = New Bitmap(mySourceReplay.FromSource("ui_battleResult_veh_sau_enemy.png"))
             Using imgGrSAU = Graphics.FromImage(bmpTopCaptures)
-                Using vehIcon = New Bitmap(iconDefSAU)
+                Using src = iconDefSAU, vehIcon = New Bitmap(src)
                     imgGrSAU.DrawImage(vehIcon, colIndent, iconTankOffset, iconSize, squareDim)
                 End Using
             End Using
@@ -221,7 +221,7 @@ Partial Public Class frm_UI_BattleResult
                 whoWin = ""
                 Dim iconSourceTT = New Bitmap(mySourceReplay.FromSource("ui_battleResult_win_to_ally.png"))
                 Using imgWinIcon = Graphics.FromImage(bmpTopCaptures)
-                    Using vehIcon = New Bitmap(iconSourceTT)
+                    Using src = iconSourceTT, vehIcon = New Bitmap(src)
                         ' The win marker uses fixed positions on either side of the 640 px centre,
                         ' at 477 for ally and 583 for enemy. Its width comes from the image and
                         ' its height is forced to 29.
@@ -233,7 +233,7 @@ Partial Public Class frm_UI_BattleResult
                 whoWin = ""
                 Dim imgWinIcon = New Bitmap(mySourceReplay.FromSource("ui_battleResult_win_to_enemy.png"))
                 Using gr = Graphics.FromImage(bmpTopCaptures)
-                    Using vehIcon = New Bitmap(imgWinIcon)
+                    Using src = imgWinIcon, vehIcon = New Bitmap(src)
                         gr.DrawImage(vehIcon, 583, 11, imgWinIcon.Width, 29)
                     End Using
                 End Using
@@ -299,6 +299,10 @@ Partial Public Class frm_UI_BattleResult
         g.DrawString(stringEnemyTitle, fntArial, Brushes.Black, txtEnemyPosX + 1, txtAllliePosY + 1)
         g.DrawString(stringEnemyTitle, fntArial, drawBshRed, txtEnemyPosX, txtAllliePosY)
         '\draw Enemy or Defence text:
+        drawBshGray.Dispose()
+        drawBshGreen.Dispose()
+        drawBshRed.Dispose()
+        End Using
         PictureBox_TopLine.Image = bmpTopCaptures
 
         PictureBox_TopLine.Image = bmpTopCaptures
