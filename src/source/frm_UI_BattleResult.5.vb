@@ -83,11 +83,12 @@ Partial Public Class frm_UI_BattleResult
             ' The name is fitted with the font matching the player's state: bold when alive,
             ' regular otherwise.
             Dim ts1 As New Font(DataGridView1.Font, FontStyle.Regular)
-            If Жив Then ts1 = New Font(DataGridView1.Font, FontStyle.Bold)
+            If Жив Then ts1.Dispose() : ts1 = New Font(DataGridView1.Font, FontStyle.Bold)
 
             ' When the nick is hidden, no clan tag is passed, so the fitted name carries only the
             ' fake nick.
             Dim Имя = УместитьИмя_парсер2021(Ник, If(НикСкрывается, "", Клан), ширинаИмени, ts1)
+            ts1.Dispose()
 
             ' Изображение танка и страны
             Dim veh_Image As New Bitmap(17, 21)
@@ -172,7 +173,9 @@ Partial Public Class frm_UI_BattleResult
 
                 ' Ally layout: flag on the right at x=73, class icon and contour from the left;
                 ' the enemy icon mirrors this.
-                Graphics.FromImage(icon).DrawImage(flag, 73, СмещениеФлажка, flag.Width, flag.Height)
+                Using grFlag As Graphics = Graphics.FromImage(icon)
+                    grFlag.DrawImage(flag, 73, СмещениеФлажка, flag.Width, flag.Height)
+                End Using
 
                 If contour_loaded Then
 
@@ -196,6 +199,7 @@ Partial Public Class frm_UI_BattleResult
                 Dim position_x As Integer = 32 - (size.Width / 2)
 
                 gr1.DrawString(LvlNumber, fontcuprum, SB1, position_x, 6)
+                gr1.Dispose()
 
                 ' The anonymous mark needs both the battle-wide flag and the player's own flag;
                 ' the real-names box does not affect it.
@@ -207,7 +211,9 @@ Partial Public Class frm_UI_BattleResult
                         ' veh_nation now holds the load result of the anonymous image, not of the
                         ' class icon.
                         If veh_nation Then
-                            Graphics.FromImage(icon).DrawImage(anonim, 55, 8, anonim.Width, anonim.Height)
+                            Using grAnonim As Graphics = Graphics.FromImage(icon)
+                                grAnonim.DrawImage(anonim, 55, 8, anonim.Width, anonim.Height)
+                            End Using
                         End If
                     End If
                 End If
@@ -327,7 +333,9 @@ Partial Public Class frm_UI_BattleResult
                 Dim icon2 As New Bitmap(100, 21)
 
                 ' Enemy layout: flag on the left at x=0.
-                Graphics.FromImage(icon2).DrawImage(flag, 0, СмещениеФлажка, flag.Width, flag.Height)
+                Using grFlag As Graphics = Graphics.FromImage(icon2)
+                    grFlag.DrawImage(flag, 0, СмещениеФлажка, flag.Width, flag.Height)
+                End Using
 
                 If contour_loaded Then
                     Using gr As Graphics = Graphics.FromImage(icon2)
@@ -348,6 +356,7 @@ Partial Public Class frm_UI_BattleResult
                 Dim position_x As Integer = 68 - (size.Width / 2)
 
                 gr1.DrawString(LvlNumber, fontcuprum, SB1, position_x, 6)
+                gr1.Dispose()
 
 
                 If ThisReplay.Arena.RollPrefs.ВБоюЕстьАнонимы Then
@@ -359,7 +368,9 @@ Partial Public Class frm_UI_BattleResult
 
                         Dim anonim As New Bitmap(BitmapTools.FromSource("ui_battleResult_anonim.png", veh_nation))
                         If veh_nation Then
-                            Graphics.FromImage(icon2).DrawImage(anonim, 55, 8, anonim.Width, anonim.Height)
+                            Using grAnonim As Graphics = Graphics.FromImage(icon2)
+                                grAnonim.DrawImage(anonim, 55, 8, anonim.Width, anonim.Height)
+                            End Using
                         End If
                     End If
                 End If
