@@ -291,14 +291,14 @@ Partial Public Class frm_UI_BattleResult
                 End Select
             End If
         End If
-        Dim yapicha As System.Drawing.Image = PictureTank.Image
-        If Not yapicha Is Nothing Then PictureTank.Image.Dispose()
+        Dim yapicha As System.Drawing.Image = PictureTank.BackgroundImage
 
         ' An empty file name goes straight to the placeholder. Otherwise the placeholder is used
         ' whenever FromSource leaves getPic False.
         Dim jopicha As System.Drawing.Bitmap = If(Picture.Count > 0, news.FromSource(Picture, getPic), My.Resources.veh_noImage)
         If Not getPic Then jopicha = My.Resources.veh_noImage
         PictureTank.BackgroundImage = jopicha
+        If Not yapicha Is Nothing AndAlso Not yapicha Is jopicha Then yapicha.Dispose()
         идетПерерисовкаРезультатовИгрока = False
     End Sub
 
@@ -547,7 +547,9 @@ Partial Public Class frm_UI_BattleResult
     Public Sub НарисоватьМаршрут(battle_id As String)
         Dim route As New Cls_Draw_Routes
         Dim pict As System.Drawing.Bitmap = route.ПолучитьМаршрутДляФормыДеталейБоя(battle_id)
+        Dim oldRoute As System.Drawing.Image = PictureBox_Routes.Image
         PictureBox_Routes.Image = pict
+        If Not oldRoute Is Nothing AndAlso Not oldRoute Is pict Then oldRoute.Dispose()
     End Sub
 
     ''' <summary>
