@@ -62,6 +62,7 @@ Partial Public Class frm_UI_BattleResult
                 End Using
             End Using
         Next
+        _window_middle.Dispose()
 
         'верх
 
@@ -73,6 +74,7 @@ Partial Public Class frm_UI_BattleResult
                 g.DrawImage(img, 0, 0, memBitmap.Width, КонтурВерх_Высота)
             End Using
         End Using
+        _window_top.Dispose()
 
 
         'низ
@@ -85,6 +87,7 @@ Partial Public Class frm_UI_BattleResult
                 g.DrawImage(img, 0, memBitmap.Height - КонтурНиз_Высота, memBitmap.Width, КонтурНиз_Высота)
             End Using
         End Using
+        _window_bottom.Dispose()
 
 
         ' название формы
@@ -111,6 +114,7 @@ Partial Public Class frm_UI_BattleResult
         БитваБлогеров_парсер2021(memBitmap)
         '*****************************************************************************************
 
+        memGraphics.Dispose()
         Me.BackgroundImage = memBitmap
 
         АктивироватьКнопкуЗакрытия()
@@ -139,6 +143,8 @@ Partial Public Class frm_UI_BattleResult
             ' placeholders.
             Dim ЛицоВражескогоБлогера As New Bitmap(118, 220)
             Dim ЛицоБлогераМоего As New Bitmap(118, 220)
+            ЛицоВражескогоБлогера.Dispose()
+            ЛицоБлогераМоего.Dispose()
 
             Select Case текРежимИгры
                 Case СписокРежимов.БитваБлогеров2020
