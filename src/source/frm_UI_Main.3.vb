@@ -257,6 +257,12 @@ Partial Public Class frm_UI_Main
 		result.DrawString(BGTitle, arial, Brushes.Black, 21, 20)
 		result.DrawString(BGTitle, arial, Brushes.WhiteSmoke, 20, 20)
 
+		result.Dispose()
+		b.Dispose()
+		_window_middle.Dispose()
+		_window_top.Dispose()
+		_window_bottom.Dispose()
+
 		BackgroundImage = BG
 
 	End Sub
@@ -309,6 +315,7 @@ Partial Public Class frm_UI_Main
 			' The shared button image is stretched to each button's own size.
 			Dim buttonBitmap As New Bitmap(Кнопка.Width, Кнопка.Height)
 			Dim result As Graphics = Graphics.FromImage(buttonBitmap)
+			result.Dispose()
 			Dim buttonImage As New Bitmap(My.Resources.button)
 
 			Using grfx As Graphics = Graphics.FromImage(buttonBitmap)
@@ -432,15 +439,15 @@ Partial Public Class frm_UI_Main
 	Public Sub ПерейтиКФайлу(вперёд As Boolean, Optional количество As Integer = 1)
 		Dim was As Boolean = True
 		' Moves are counted from the current replay's position in FilesInFolder. For example,
-		' index 5 with ButtonBackward10 opens index -5 relative... index 5 minus 10.
+		' index 5 with ButtonBackward10 opens index 0, as moves stop at the ends of the list.
 		Dim indexOfPrimaryFile As Integer = FilesInFolder.IndexOf(ПолучитьПутькРеплею())
 
 		Select Case вперёд
 			Case False
-				dropFileName = FilesInFolder(indexOfPrimaryFile - количество)
+				dropFileName = FilesInFolder(Math.Max(0, indexOfPrimaryFile - количество))
 			' was is True, so this branch handles forward moves.
 			Case was 'вверх
-				dropFileName = FilesInFolder(indexOfPrimaryFile + количество)
+				dropFileName = FilesInFolder(Math.Min(FilesInFolder.Count - 1, indexOfPrimaryFile + количество))
 		End Select
 
 		If File.Exists(dropFileName) = True Then
