@@ -31,6 +31,8 @@ Partial Public Class frm_UI_Main
                     gr.DrawImage(bm, 0, 0, pict.Width, pict.Height)
                 End Using
             End Using
+            g.Dispose()
+            pictureColor.Dispose()
             Button_Взвод.Image = pict
         ElseIf СуществуетВзвод = ПокраситьЕщеРаз Then
             Dim pict As New Bitmap(Button_Взвод.Width, Button_Взвод.Height)
