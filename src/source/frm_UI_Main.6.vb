@@ -58,13 +58,16 @@ Partial Public Class frm_UI_Main
     ''' ExecutablePath are skipped, so such a process counts as not running.
     ''' </summary>
     Public Function ПроцессЗапущен_2(полныйПутьФайла As String) As Boolean
-        Dim searcher As New ManagementObjectSearcher("SELECT * FROM Win32_Process")
-        For Each proc As ManagementObject In searcher.Get()
-            If proc("ExecutablePath") IsNot Nothing Then
-                Dim processPath As String = proc("ExecutablePath").ToString()
-                If LCase(полныйПутьФайла) = LCase(processPath) Then Return True
-            End If
-        Next
+        Using searcher As New ManagementObjectSearcher("SELECT * FROM Win32_Process")
+            Using результаты As ManagementObjectCollection = searcher.Get()
+                For Each proc As ManagementObject In результаты
+                    If proc("ExecutablePath") IsNot Nothing Then
+                        Dim processPath As String = proc("ExecutablePath").ToString()
+                        If LCase(полныйПутьФайла) = LCase(processPath) Then Return True
+                    End If
+                Next
+            End Using
+        End Using
         Return False
     End Function
 
@@ -428,9 +431,12 @@ Partial Public Class frm_UI_Main
         ' ФонДляИнфоКарты stays blank for the next display.
         Dim ИнфоКартыПодготовленныйФон As New Bitmap(ФонДляИнфоКарты)
         Dim шрифт As Font = шрифты.Использовать_Cuprum_Bold(12)
-        Dim gr As Graphics = Graphics.FromImage(ИнфоКартыПодготовленныйФон)
-        gr.DrawString(ThisReplay.Arena.MapPrefs.РусскоеИмяКарты, шрифт, New SolidBrush(Color.LightGray), 11, 8)
+        Using gr As Graphics = Graphics.FromImage(ИнфоКартыПодготовленныйФон), кисть As New SolidBrush(Color.LightGray)
+            gr.DrawString(ThisReplay.Arena.MapPrefs.РусскоеИмяКарты, шрифт, кисть, 11, 8)
+        End Using
+        Dim староеИзображение As Image = формаИнфоКарты.BackgroundImage
         формаИнфоКарты.BackgroundImage = ИнфоКартыПодготовленныйФон
+        If староеИзображение IsNot Nothing Then староеИзображение.Dispose()
         формаИнфоКарты.Label1.Text = ThisReplay.Arena.MapPrefs.ОписаниеКарты
         формаИнфоКарты.Show(Me)
         формаИнфоКарты.Location = КоординатыФормыИнфоКарты
