@@ -46,10 +46,16 @@ Public Class frm_UI_PopUp_Badge
 
         Dim хайлайты As Bitmap = ПолучитьПодкрасНашивки2021(ThisReplay.Arena.Gamers(BattleID).Badge.Prefs("0").ЦветФона)
         Кисть.DrawImage(хайлайты, 1, 1, хайлайты.Width, хайлайты.Height)
+        хайлайты.Dispose()
 
         Dim Нашивка As Bitmap = Извлекатель.FromSource(ThisReplay.Arena.Gamers(BattleID).Badge.Prefs("0").БольшаяКартинка, Получилось)
         Кисть.DrawImage(Нашивка, 20, 20, Нашивка.Width, Нашивка.Height)
+        Нашивка.Dispose()
+        Кисть.Dispose()
+        Краска.Dispose()
+        Dim старыйФон = Me.BackgroundImage
         Me.BackgroundImage = НовыйХолст
+        If старыйФон IsNot Nothing Then старыйФон.Dispose()
     End Sub
     Private Function ПолучитьПодкрасНашивки2021(кодЦвета As String) As Bitmap
         Dim Извлекатель As New Cls_GetBitmap
@@ -62,7 +68,9 @@ Public Class frm_UI_PopUp_Badge
         ' If the file is not found, a blank canvas is returned, so only the frame and badge show.
         If Получилось Then
             Кисть.DrawImage(Картинка, 1, 1, Картинка.Width, Картинка.Height)
+            Картинка.Dispose()
         End If
+        Кисть.Dispose()
         Return ЦельХолст
     End Function
 
