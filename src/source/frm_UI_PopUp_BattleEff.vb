@@ -33,7 +33,13 @@ Public Class frm_UI_PopUp_BattleEff
         граф.FillRectangle(кисть_обводка, 0, 0, ширина_битмапа, 1) : 'сверху
         граф.FillRectangle(кисть_обводка, ширина_битмапа - 1, 0, 1, высота_битмапа) : 'справа
         граф.FillRectangle(кисть_обводка, 0, высота_битмапа - 1, ширина_битмапа, высота_битмапа) : 'снизу
+        кисть_обводка.Dispose()
+        кисть_текст.Dispose()
+        кисть.Dispose()
+        граф.Dispose()
+        Dim старый_фон As Image = Me.BackgroundImage
         Me.BackgroundImage = битмап
+        If старый_фон IsNot Nothing Then старый_фон.Dispose()
         Me.Size = размер
     End Sub
     '==============================
