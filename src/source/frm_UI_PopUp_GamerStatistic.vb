@@ -72,6 +72,7 @@ Public Class frm_UI_PopUp_GamerStatistic
 
 
         Dim РегионКитай As Boolean = False
+        КартинкаКластера_.Dispose()
         Select Case Region
             Case "RU"
                 КартинкаКластера_ = New Bitmap(GetPNG.FromSource("ui_main_cluster_ru.png"))
@@ -268,6 +269,10 @@ Public Class frm_UI_PopUp_GamerStatistic
             Dim ПозицияПоГоризонталиEF_Подпись = 105
             графика.DrawString("EFF", шрифт, кистьСерая, ПозицияПоГоризонталиEF_Подпись, высотаСтроки)
             графика.DrawString(EF_ЧислоРазряженноеПробеламиBattleCount, шрифтЖирный, бвВыведенныеЗнач_EF, ПозицияПоГоризонталиEF, высотаСтроки)
+            бвВыведенныеЗнач_WGR.Dispose()
+            бвВыведенныеЗнач_WN8.Dispose()
+            бвВыведенныеЗнач_WIN.Dispose()
+            бвВыведенныеЗнач_EF.Dispose()
 
             высотаСтроки += 30
 
@@ -309,11 +314,20 @@ Public Class frm_UI_PopUp_GamerStatistic
         графика.FillRectangle(КистьГраницы, 0, 0, ширинаРезультатаСтатистики, 1)
         графика.FillRectangle(КистьГраницы, ширинаРезультатаСтатистики - 1, 0, 1, высотаСтроки)
         графика.FillRectangle(КистьГраницы, 0, высотаСтроки - 1, ширинаРезультатаСтатистики, высотаСтроки)
+        КистьГраницы.Dispose()
+        brush.Dispose()
+        КистьДневник.Dispose()
+        кистьСерая.Dispose()
+        кистьЖёлтаяСветлая.Dispose()
+        графика.Dispose()
+        КартинкаКластера_.Dispose()
         Dim РазмерОкна As System.Drawing.Size
         РазмерОкна.Width = ширинаРезультатаСтатистики
         РазмерОкна.Height = высотаСтроки
 
+        Dim прежнийФон As Image = Me.BackgroundImage
         Me.BackgroundImage = изображение
+        If прежнийФон IsNot Nothing Then прежнийФон.Dispose()
         ' Only the top-left measured area of the background bitmap stays visible.
         Me.Size = РазмерОкна
 
