@@ -374,6 +374,11 @@ Public Class frm_UI_Preferences
         gr.DrawString(title, шрифт, Brushes.Black, 19, 42 - 22)
         gr.DrawString(title, шрифт, Brushes.Black, 21, 42 - 22)
         gr.DrawString(title, шрифт, Brushes.WhiteSmoke, 20, 42 - 22)
+        gr.Dispose()
+        viewBrush.Dispose()
+        windowMidle.Dispose()
+        windowTop.Dispose()
+        windowBottom.Dispose()
 
         ' картинка в фон
         Me.BackgroundImage = im
