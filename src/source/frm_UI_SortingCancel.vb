@@ -60,6 +60,7 @@ Public Class frm_UI_SortingCancel
 #Region " Таймер перерисовки статуса выполнения ------------------------------"
     Private рисоватьНижнююКартинку As Boolean = False
     Private statusPict As Bitmap
+    Private прежняяКартинка As Bitmap
 #End Region
 
 #End Region
@@ -165,6 +166,11 @@ Public Class frm_UI_SortingCancel
     End Sub
     Private Sub СортировщикРеплеев_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles СортировщикРеплеев.RunWorkerCompleted
         frm_UI_SortingStatus.Close()
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message, vbOKOnly, "ошибка сортировки")
+            Me.Close()
+            Return
+        End If
         Dim files = New List(Of String)()
         ' Only replays that now sit in the top folder are passed on to the main form.
         files.AddRange(Directory.GetFiles(путь, "*.wotreplay"))
@@ -210,19 +216,26 @@ Public Class frm_UI_SortingCancel
         For Each i In Dirs
             ' Only files inside subfolders are gathered, whatever their extension. Files already
             ' in the top folder are left where they are.
-            Dim FileLines() As String = Directory.GetFiles(i)
+            Dim FileLines() As String = Nothing
+            Try
+                FileLines = Directory.GetFiles(i)
+            Catch ex As Exception
+                Continue For
+            End Try
             For Each j In FileLines
                 Files.Add(j)
             Next
         Next
 
         всего = Files.Count
+        Dim перемещено As Integer = 0
         'переносим файлы из вложенных в конечную папку
         For f = 0 To Files.Count - 1
             проверено = f
             ' f is zero-based, so the text shows f + 1 while проверено stays zero-based.
             statusTxt = "Перемещение реплеев: " & f + 1 & " из " & всего
             ПереместитьФайл(Files(f), путь)
+            If Not File.Exists(Files(f)) Then перемещено += 1
         Next
 
         ' Dirs is filled parent-first, since each folder is added before its subfolders are
@@ -238,8 +251,12 @@ Public Class frm_UI_SortingCancel
             Попытки -= 1
         Loop
 
-        результат = "Перемещено файлов: " & Files.Count & vbCrLf & _
-                    "Удалено папок: " & Dirs.Count
+        Dim удалено As Integer = 0
+        For Each d In Dirs
+            If Not Directory.Exists(d) Then удалено += 1
+        Next
+        результат = "Перемещено файлов: " & перемещено & vbCrLf & _
+                    "Удалено папок: " & удалено
         ' неУдаленныеПапки counts every failed delete across all passes, so one stubborn folder
         ' can add to it many times.
         If неУдаленныеПапки > 0 Then
@@ -260,9 +277,9 @@ Public Class frm_UI_SortingCancel
                 ' Folders removed in an earlier pass no longer exist and are skipped, so a retry
                 ' only works on what is left.
                 If (Directory.Exists(Dirs(i))) Then
-                    ' The delete is recursive, so anything still inside the folder goes with it,
-                    ' including a file whose move failed.
-                    Directory.Delete(Dirs(i), True)
+                    ' The delete is not recursive, so a folder that still holds anything,
+                    ' including a file whose move failed, is kept.
+                    Directory.Delete(Dirs(i), False)
                 End If
             Catch ex As Exception
                 неУдаленныеПапки += 1
@@ -362,12 +379,12 @@ Public Class frm_UI_SortingCancel
             завершитьПрогноз = False
         Else
             ' A value of 0 means timing has not started. The finish branch resets it to 0.
-            If startTics = 0 Then startTics = GetTickCount()
+            If startTics = 0 Then startTics = (Environment.TickCount And &HFFFFFFFFL)
 
             If сделатьПаузу And pauseTics = 0 Then
-                pauseTics = GetTickCount()
+                pauseTics = (Environment.TickCount And &HFFFFFFFFL)
             ElseIf Not сделатьПаузу And pauseTics > 0 Then
-                Dim buffer As Long = GetTickCount()
+                Dim buffer As Long = (Environment.TickCount And &HFFFFFFFFL)
                 ' While paused, pauseTics holds the pause start. For example, a pause from 5000 to
                 ' 8000 ms gives -3000 here, so startTics moves 3000 ms later and the paused time
                 ' is left out of the elapsed time.
@@ -381,7 +398,7 @@ Public Class frm_UI_SortingCancel
                     If Not lastVal = проверено Then
                         ' Average time per file times the files left. For example, 10000 ms for 20
                         ' of 100 files gives 500 ms * 80 = 40000 ms.
-                        Dim oneTic As Long = (GetTickCount() - startTics) / проверено * (всего - проверено)
+                        Dim oneTic As Long = ((Environment.TickCount And &HFFFFFFFFL) - startTics) / проверено * (всего - проверено)
                         Dim newtime As Date = Now.AddMilliseconds(oneTic)
                         прогноз = newtime
                         lastVal = проверено
@@ -405,6 +422,8 @@ Public Class frm_UI_SortingCancel
                 frm_UI_SortingStatus.PictureBox1.Image = statusPict
             Case Topic
                 frm_UI_SortingStatus.BackgroundImage = statusPict
+                If прежняяКартинка IsNot Nothing AndAlso прежняяКартинка IsNot statusPict Then прежняяКартинка.Dispose()
+                прежняяКартинка = statusPict
         End Select
 
         рисоватьНижнююКартинку = Not рисоватьНижнююКартинку
@@ -424,6 +443,7 @@ Public Class frm_UI_SortingCancel
             End Using
         End Using
         billet.DrawString(statusTxt, шрифтНадписи, кистьНадписи, 8, 12)
+        billet.Dispose()
 
         Return фонРисунок
     End Function
