@@ -86,6 +86,11 @@ Public Class frm_UI_prefs_XML
         RezultGraphic.DrawString(Форма_имя, Форма_шрифт, Brushes.Black, 19, 20)
         RezultGraphic.DrawString(Форма_имя, Форма_шрифт, Brushes.Black, 21, 20)
         RezultGraphic.DrawString(Форма_имя, Форма_шрифт, Brushes.WhiteSmoke, 20, 20)
+        RezultGraphic.Dispose()
+        HorizontalBars2.Dispose()
+        BackgroundWindow.Dispose()
+        TopPanel.Dispose()
+        BottomPanel.Dispose()
         BackgroundImage = RezultBitmap
     End Sub
 
@@ -297,11 +302,14 @@ Public Class frm_UI_prefs_XML
         Dim nameSplit() = Split(имя, "_")
         Dim кодМассива As Integer = CInt(nameSplit(1))
 
-        ' Only a label needs redirecting to its picture box. Its own colour is restored by the
-        ' label's MouseLeave handler after this call.
+        ' A label is redirected to its picture box. Its own colour is restored by the
+        ' label's MouseLeave handler after this call; a picture box restores its label here.
         If nameSplit(0) = "Label" Then
             Dim kod As Integer = Array.IndexOf(sds.названияЭлементов_UI_prefs_XML, имя)
             элемент = sds.элементыИнтерфейса_UI_prefs_XML(kod + 1)
+        ElseIf nameSplit(0) = "PictureBox" Then
+            Dim kod As Integer = Array.IndexOf(sds.названияЭлементов_UI_prefs_XML, имя)
+            sds.элементыИнтерфейса_UI_prefs_XML(kod - 1).ForeColor = Color.FromArgb(sds.clr(1), sds.clr(1), sds.clr(1))
         End If
 
         Dim состояниеЧекбокса As Boolean = sds.состояниеЧекбоксов_UI_prefs_XML(кодМассива) 'получаем состояние
