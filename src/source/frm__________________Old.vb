@@ -54,6 +54,7 @@ Public Class frm_DEV_ПоискУникальных
     Private Property ПоискПриостановленКнопкой As Boolean = False
     Private Property ПоискПриостановленПриложением As Boolean = False
     Private Property ПриостановитьПоискКакКнопкой As Boolean = False
+    Private Property ПоискПрерванЗакрытием As Boolean = False
 
 
     Private Const SC_CLOSE As Integer = &HF060
@@ -108,6 +109,8 @@ Public Class frm_DEV_ПоискУникальных
             If IO.File.Exists(текущийФайлПарсера) Then
                 Call ЗаписатьТекстВФайл(текущийФайлПарсера, IO.Path.Combine(Application.StartupPath, ФайлПаузыПоискаУникальных))
             End If
+            ПоискПрерванЗакрытием = True
+            ПоискПриостановленКнопкой = False
         End If
 
         СохранитьИсточникИЦель()
@@ -346,8 +349,9 @@ Public Class frm_DEV_ПоискУникальных
         Статус = ""
 
         pBarVal = 0
+        ПоискПрерванЗакрытием = False
         ' Starting pBarMax at 1 makes the timer's percentage and progress bar read 0 until the
-        ' list is counted. With an empty list it stays that way.
+        ' list is counted. With an empty list the worker sets it to 0 when it finishes.
         pBarMax = 1
         Timer1.Start()
         ВыключитьКнопкуЗакрытия()
@@ -547,6 +551,7 @@ Public Class frm_DEV_ПоискУникальных
                     Do While ПоискПриостановленКнопкой = True
                         Threading.Thread.Sleep(1000)
                     Loop
+                    If ПоискПрерванЗакрытием Then Exit For
                     ЗаписатьУникальныйКлючРеплея(ТекущийРеплей)
 
                     ' The key line is written before this check, so incomplete replays also get
@@ -591,6 +596,8 @@ Public Class frm_DEV_ПоискУникальных
             Next
 
             СписокРеплеев.Clear()
+        Else
+            pBarMax = 0
         End If
 
         АктивироватьКнопкуПаузы = False
@@ -633,6 +640,10 @@ Public Class frm_DEV_ПоискУникальных
     ''' The reported count is the whole list size, including files skipped by resuming.
     ''' </summary>
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If ПоискПрерванЗакрытием Then
+            Timer1.Stop()
+            Return
+        End If
         Panel1.Visible = True
         Me.Size = РазмерПриНастройке
         Timer1.Stop()
@@ -646,9 +657,20 @@ Public Class frm_DEV_ПоискУникальных
         СтатусСтрока(0) & vbCrLf &
         СтатусСтрока(1)
 
+        Dim стильСообщения As MsgBoxStyle = MsgBoxStyle.Information
+        Dim заголовокСообщения As String = "Поиск завершен"
+        If e.Error IsNot Nothing Then
+            strСообщение = "Поиск в папке """ & ГдеИскать & """ остановлен из-за ошибки на реплее " & pBarVal + 1 & " из " & pBarMax & ":" & vbCrLf &
+            e.Error.Message & vbCrLf & vbCrLf &
+            СтатусСтрока(0) & vbCrLf &
+            СтатусСтрока(1)
+            стильСообщения = MsgBoxStyle.Critical
+            заголовокСообщения = "Поиск прерван"
+        End If
+
         ' The form is hidden during the message, then shown topmost again at the setup size.
         Me.Hide()
-        MsgBox(strСообщение, MsgBoxStyle.Information, "Поиск завершен")
+        MsgBox(strСообщение, стильСообщения, заголовокСообщения)
         Show()
         Me.TopMost = True
         Label_Статус1.Text = ""
