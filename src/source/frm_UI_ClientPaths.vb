@@ -32,7 +32,7 @@ Public Class frm_UI_ClientPaths
         DataGridView1.ForeColor = fonColor
         DataGridView1.GridColor = textColor
         DataGridView1.Columns(0).HeaderCell.Style.BackColor = fonColor
-        DataGridView1.Columns(0).HeaderCell.Style.ForeColor = fonColor
+        DataGridView1.Columns(0).HeaderCell.Style.ForeColor = textColor
 
         play.НайтиВсехКлиентов()
         play.НайтиКлиентаДляРеплея()
