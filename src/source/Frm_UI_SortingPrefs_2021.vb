@@ -757,7 +757,7 @@ Public Class Frm_UI_SortingPrefs_2021
                 ' example, "x.wotreplay" becomes "x_<md5>.wotreplay". If that name also exists,
                 ' File.Move throws and the failure is logged.
                 Dim супрефакс As String = "_" & mdOT
-                куда = файл.DirectoryName & "\" & Replace(файл.Name, файл.Extension, "") & супрефакс & файл.Extension
+                куда = файл.DirectoryName & "\" & IO.Path.GetFileNameWithoutExtension(файл.Name) & супрефакс & файл.Extension
 
                 Try
                     File.Move(какой, куда)

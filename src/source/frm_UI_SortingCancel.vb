@@ -310,7 +310,7 @@ Public Class frm_UI_SortingCancel
             While (Not flag)
                 ' On a clash the copy number goes before the extension. For example, "a.wotreplay"
                 ' becomes "a_1.wotreplay", then "a_2.wotreplay", until a free name is found.
-                destFile = TargetPath & "\" & Replace(исходныйФайл.Name, исходныйФайл.Extension, "") & "_" & countFile & исходныйФайл.Extension
+                destFile = TargetPath & "\" & IO.Path.GetFileNameWithoutExtension(исходныйФайл.Name) & "_" & countFile & исходныйФайл.Extension
                 If (Not File.Exists(destFile)) Then
                     flag = True
                 End If
