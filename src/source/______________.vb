@@ -107,7 +107,7 @@ Module Mod_Глобальный
     Friend Const EFF_6_unique As Integer = 1882
 
     ''' <summary>
-    ''' Win rates are in percent. SetWINcolor compares them only after rounding to a whole number.
+    ''' Win rates are in percent. SetWINcolor compares them with their fraction.
     ''' </summary>
     Friend Const WIN_1_very_bad As Double = 0
     Friend Const WIN_2_bad As Double = 46.37
@@ -348,15 +348,14 @@ Module Mod_Глобальный
         End Select
     End Function
     ''' <summary>
-    ''' CInt rounds to a whole number before the comparison with the fractional bounds, with halves
-    ''' going to the even number. A rate of 52.5 becomes 52, below 52.55, so it is normal; 52.6
-    ''' becomes 53, which is good. Because WIN_1_very_bad is 0, a rate of 0 or unparseable text
+    ''' The rate is compared with its fraction against the fractional bounds: 46.4 is above 46.37,
+    ''' so it is bad, not very bad. Because WIN_1_very_bad is 0, a rate of 0 or unparseable text
     ''' matches no band.
     ''' </summary>
     Public Function SetWINcolor(рейтинг As String) As Color
-        Dim p As Integer
+        Dim p As Double
         Try
-            p = CInt(рейтинг)
+            p = CDbl(рейтинг)
         Catch ex As Exception
             p = 0
         End Try
