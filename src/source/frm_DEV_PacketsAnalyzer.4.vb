@@ -104,17 +104,20 @@ Partial Public Class frm_DEV_PacketsAnalyzer
                     ' ИнтерпретироватьПоМеткам greys the other three.
                     nxt += 3
                 Case "75"
+                    If LoadedPacket.currentPacketLen < nxt + 2 Then Continue Do
                     VirTable.Rows(nxt).Item(4) = "Значение Byte"
                     nxt += 1
                     VirTable.Rows(nxt).Item(2) = "Byte"
                     VirTable.Rows(nxt).Item(4) = "= " & VirTable.Rows(nxt).Item(1)
                 Case "77"
+                    If LoadedPacket.currentPacketLen < nxt + 3 Then Continue Do
                     VirTable.Rows(nxt).Item(4) = "Значение Int16"
                     nxt += 1
                     VirTable.Rows(nxt).Item(4) = "= " & ИнтерпретироватьКак_Int16(nxt)
                     VirTable.Rows(nxt).Item(2) = "Int16"
                     nxt += 1
                 Case "113"
+                    If LoadedPacket.currentPacketLen < nxt + 2 Then Continue Do
                     VirTable.Rows(nxt).Item(4) = "Двоеточие?"
                     nxt += 1
                     VirTable.Rows(nxt).Item(4) = "Счётчик?"
