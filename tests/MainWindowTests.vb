@@ -136,4 +136,62 @@ Public Class MainWindowTests
         Закрыть(окно)
     End Sub
 
+    <Fact>
+    Public Sub НеполныйРеплей_НаПолосеРезультатаЕстьПредупреждение()
+        ПодготовитьПапкуКонтента()
+        ПрочестьФайлКакРеплей(Directory.GetFiles(НоваяПапкаРеплеев(), "20200504*").Single(), GlobalPref.ReadModes.ForUI)
+        Assert.True(ThisReplay.FileOnHdd.IsNotFullReplay)
+        PictureCasher("ui_main_wall_replayBroken.png") = New Bitmap(1008, 235)
+        Try
+            Using полоса As Bitmap = New Cls_РисованиеИнтерфейса().Картинку_сМедалями_После_1_4("")
+                ' The warning is drawn in WhiteSmoke on the blank wall, from y 40.
+                Assert.Contains(Enumerable.Range(0, 1008 * 36), Function(i) полоса.GetPixel(i Mod 1008, 40 + i \ 1008).GetBrightness() > 0.8F)
+            End Using
+        Finally
+            PictureCasher.Remove("ui_main_wall_replayBroken.png")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub БлокМиникартыБезСтрокиОбъектов_РисуетСлой()
+        ПодготовитьПапкуКонтента()
+        ПрочестьФайлКакРеплей(Directory.GetFiles(НоваяПапкаРеплеев()).Min(), GlobalPref.ReadModes.ForUI)
+        ThisReplay.Arena.MapPrefs.СтрокаОбъектов = ""
+        Dim слой As New Bitmap(300, 300)
+        Using g = Graphics.FromImage(слой)
+            g.Clear(Color.Red)
+        End Using
+        PictureCasher(ThisReplay.Arena.MapPrefs.ФайлИзображенияСлоя) = слой
+        Try
+            Using блок As Bitmap = New Cls_РисованиеИнтерфейса().Блок_с_миникартой()
+                ' The layer lies over the map, from (207, 12) to (507, 312).
+                Assert.Equal(Color.Red.ToArgb(), блок.GetPixel(357, 162).ToArgb())
+            End Using
+        Finally
+            PictureCasher.Remove(ThisReplay.Arena.MapPrefs.ФайлИзображенияСлоя)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ШагЗаПустойФайлНаКраюПапки_ЧитаетЕгоСнова()
+        ОшибкиОкон.Clear()
+        Dim папка As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(папка)
+        Dim реплей As String = Path.Combine(папка, "a.wotreplay"), пустой As String = Path.Combine(папка, "b.wotreplay")
+        ЗаписатьРеплей(реплей, {Старт(), Итоги()})
+        File.WriteAllBytes(пустой, {})
+        Dim окно As frm_UI_Main = ЗапуститьПрограмму(реплей)
+        Assert.True(ЖдатьНаФорме(окно, Function() ThisReplay.FileOnHdd.Adress = реплей AndAlso Not окно.СчитатьИнфуИзРеплея.IsBusy AndAlso FilesInFolder.Count = 2))
+        ' The folder's order is the file system's: the step goes towards the empty file.
+        Dim кнопка As Button = If(FilesInFolder.IndexOf(реплей) = 0, окно.ButtonForward, окно.ButtonBackward)
+        окно.Invoke(Sub() кнопка.PerformClick())
+        Assert.True(ЖдатьНаФорме(окно, Function() ThisReplay.FileOnHdd.Adress = пустой AndAlso Not окно.СчитатьИнфуИзРеплея.IsBusy))
+        ' The empty file leaves the buttons as they were, so the same step is offered again.
+        окно.Invoke(Sub() кнопка.PerformClick())
+        Assert.True(ЖдатьНаФорме(окно, Function() Not окно.СчитатьИнфуИзРеплея.IsBusy))
+        Assert.Equal(пустой, ThisReplay.FileOnHdd.Adress)
+        Assert.Empty(ОшибкиОкон)
+        окно.Invoke(Sub() окно.Close())
+    End Sub
+
 End Class

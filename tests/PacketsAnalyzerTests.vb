@@ -112,4 +112,20 @@ Public Class PacketsAnalyzerTests
         окно.Invoke(Sub() окно.Close())
     End Sub
 
+    <Fact>
+    Public Sub ТолькоБольшие_БезБольшихПакетов_ОстаётсяНаПакете()
+        ОшибкиОкон.Clear()
+        Dim окно As frm_UI_Main = Nothing
+        Dim ан = ОткрытьАнализатор(BinaryPartTests.Поток(), окно)
+        ан.Invoke(Sub()
+                      ан.CheckBox_OnlyBig.Checked = True
+                      ан.Button_LoadNext.PerformClick()
+                      ан.Button_LoadBefore.PerformClick()
+                  End Sub)
+        Assert.Equal("Пакет 0 из 61", Пакет(ан))
+        Assert.Empty(ОшибкиОкон)
+        ан.Invoke(Sub() ан.Close())
+        окно.Invoke(Sub() окно.Close())
+    End Sub
+
 End Class

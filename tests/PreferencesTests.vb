@@ -127,4 +127,25 @@ Public Class PreferencesTests
         Assert.Equal("updates.example", New My.MySettings().sUpdatesHost)
     End Sub
 
+    <Fact>
+    Public Sub ОтложенныйФайлНастроекИгры_ВозвращаетсяИБезПапкиШаблонов()
+        Dim папкаИгры As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Wargaming.net", "WorldOfTanks")
+        Directory.CreateDirectory(папкаИгры)
+        Dim настройки As String = Path.Combine(папкаИгры, "preferences.xml")
+        File.WriteAllText(Path.Combine(папкаИгры, "hidden_preferences.xml"), "<root>original</root>")
+        File.WriteAllText(настройки, "<root>template</root>")
+        Dim шаблоны As String = GlobalPref.ПутьИзменяемыхФайловPreferencesXml
+        Try
+            ' The protection switch of the preferences.xml window; the templates folder not made yet.
+            Mod_Глобальный.pref_защититьБоевойФайлНастроек = True
+            GlobalPref.ПутьИзменяемыхФайловPreferencesXml = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+            Call New cls_PreferencesXml().ОбработатьПриЗапускеПрограммы()
+        Finally
+            Mod_Глобальный.pref_защититьБоевойФайлНастроек = False
+            GlobalPref.ПутьИзменяемыхФайловPreferencesXml = шаблоны
+        End Try
+        Assert.Equal("<root>original</root>", File.ReadAllText(настройки))
+        File.Delete(настройки)
+    End Sub
+
 End Class

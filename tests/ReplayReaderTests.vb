@@ -101,4 +101,15 @@ Public Class ReplayReaderTests
         Assert.False(ThisReplay.FileOnHdd.ThisIsReplay)
     End Sub
 
+    <Fact>
+    Public Sub СкобкаВнутриСтрокиНеЛомаетБлок()
+        ПодготовитьПапкуКонтента()
+        Dim путь As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".wotreplay")
+        ЗаписатьРеплей(путь, {Старт().Replace("""Karelia""", """Karelia {night}"""), Итоги()})
+        ПрочестьФайлКакРеплей(путь, GlobalPref.ReadModes.ForUI)
+        Assert.True(ThisReplay.FileOnHdd.IsFullReplay)
+        Assert.Equal("Karelia {night}", ThisReplay.Arena.MapPrefs.ИмяКартыКакВРеплее)
+        Assert.Equal(6, ThisReplay.Arena.Gamers.Count)
+    End Sub
+
 End Class

@@ -111,4 +111,19 @@ Public Class SortingTests
         Assert.Empty(ОшибкиОкон)
     End Sub
 
+    <Fact>
+    Public Sub ОтменаПриСовпаденииИмён_ОставляетИмяДоПоследнегоРасширения()
+        Dim папка As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(Path.Combine(папка, "Карелия"))
+        File.WriteAllText(Path.Combine(папка, "a.wotreplay.wotreplay"), "1")
+        File.WriteAllText(Path.Combine(папка, "Карелия", "a.wotreplay.wotreplay"), "2")
+        НаПотокеОкон(Sub()
+                         Using отмена As New frm_UI_SortingCancel()
+                             отмена.ПереместитьФайл(Path.Combine(папка, "Карелия", "a.wotreplay.wotreplay"), папка)
+                         End Using
+                     End Sub)
+        Assert.Equal("2", File.ReadAllText(Path.Combine(папка, "a.wotreplay_1.wotreplay")))
+        Directory.Delete(папка, True)
+    End Sub
+
 End Class

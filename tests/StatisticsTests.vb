@@ -197,4 +197,11 @@ Public Class StatisticsTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ЦветПроцентаПобед_СравниваетсяСДробью()
+        ' 46.4 is above the bad band's bound 46.37, 46.3 below it.
+        Assert.Equal(SetWINcolor("47"), SetWINcolor("46,4"))
+        Assert.NotEqual(SetWINcolor("47"), SetWINcolor("46,3"))
+    End Sub
+
 End Class

@@ -124,4 +124,12 @@ Public Class UpdaterTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub СтраницаОшибкиВместоФайлаВерсии_НеПредлагаетОбновления()
+        Dim обновление As New cls_AutoUpdater
+        ' The host's answer for a missing file: an HTML page, not well-formed XML.
+        GetType(cls_AutoUpdater).GetField("телоXml", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(обновление, "<html><body>Error 404 - Page Not Found</body>")
+        Assert.Equal("", обновление.ТекстОбновления())
+    End Sub
+
 End Class
