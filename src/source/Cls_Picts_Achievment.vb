@@ -10,7 +10,7 @@ Partial Public Class Cls_Picts_Achievment
 
 #Region ": Public global variables"
     ''' <summary>
-    ''' Sub New (Cls_Picts_Achievment.2.vb) fills these arrays.
+    ''' Sub New (Cls_Picts_Achievment.Указатели.vb) fills these arrays.
     ''' </summary>
     Public указательВерсийКлиента() As String
     Public указательКодов() As String

@@ -1,7 +1,7 @@
 Namespace source
 Partial Public Class Cls_Picts_Achievment_big
     ''' <summary>
-    ''' Sub New (Cls_Picts_Achievment_big.2.vb) fills these arrays.
+    ''' Sub New (Cls_Picts_Achievment_big.Указатели.vb) fills these arrays.
     ''' </summary>
     Public указательВерсийКлиента As String()
 

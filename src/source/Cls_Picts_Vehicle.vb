@@ -1,7 +1,7 @@
 Namespace source
 Partial Public Class Cls_Picts_Vehicle
     ''' <summary>
-    ''' Sub New (Cls_Picts_Vehicle.2.vb) fills all three arrays.
+    ''' Sub New (Cls_Picts_Vehicle.Указатели.vb) fills all three arrays.
     ''' </summary>
     Public указательВерсийКлиента As String()
     Public указательКодов As String()

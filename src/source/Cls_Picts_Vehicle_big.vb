@@ -1,7 +1,7 @@
 Namespace source
 Partial Public Class Cls_Picts_Vehicle_big
     ''' <summary>
-    ''' Sub New (Cls_Picts_Vehicle_big.2.vb) fills these arrays.
+    ''' Sub New (Cls_Picts_Vehicle_big.Указатели.vb) fills these arrays.
     ''' </summary>
     Public указательКодов() As String
     Public указательВерсийКлиента() As String

@@ -2,7 +2,7 @@ Namespace source
 Partial Public Class Cls_Picts_Vehicle_contour
 
     ''' <summary>
-    ''' Sub New (Cls_Picts_Vehicle_contour.2.vb) fills all three arrays.
+    ''' Sub New (Cls_Picts_Vehicle_contour.Указатели.vb) fills all three arrays.
     ''' </summary>
     Public указательВерсийКлиента As String()
     Public указательКодов As String()
