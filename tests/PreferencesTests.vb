@@ -2,7 +2,7 @@ Imports System.Threading
 Imports Microsoft.Win32
 
 ''' <summary>
-''' Issue 11: the program settings window and the preferences.xml settings window, driven through
+''' The program settings window and the preferences.xml settings window, driven through
 ''' the main window's menu and the windows' own click and close routines, in a home folder of the
 ''' test's own (shortcut folder, Mono's registry store and the settings file live there).
 ''' </summary>

@@ -23,9 +23,9 @@ Public Class StatisticsTests
     End Sub
 
     ''' <summary>
-    ''' Opens the battle result window with the main window's button. Its Load handler belongs to
-    ''' another issue; where it is missing, Shown fails on the empty selection, and the load and the
-    ''' selection are made here.
+    ''' Opens the battle result window with the main window's button. Where the window comes up
+    ''' without its tables, Shown fails on the empty selection, and the load and the selection are
+    ''' made here.
     ''' </summary>
     Private Function ОткрытьРезультаты(окно As frm_UI_Main) As frm_UI_BattleResult
         Return НаФорме(окно, Function()
