@@ -217,7 +217,6 @@ Partial Public Class frm_DEV_MiniMapResearch
             Dim кнопка As Button = массивКнопок(n)
 
             Dim bit1 As New Bitmap(кнопка.Width, кнопка.Height)
-            Dim g1 As Graphics = Graphics.FromImage(bit1)
 
             Dim bit As New Bitmap(My.Resources.button)
             Using g As Graphics = Graphics.FromImage(bit1)
@@ -227,7 +226,6 @@ Partial Public Class frm_DEV_MiniMapResearch
                     g.DrawImage(кадриVano2, 0, 0, bit1.Width, bit1.Height)
                 End Using
             End Using
-            g1.Dispose()
             bit.Dispose()
 
             Dim c1 As Color = Color.LightGray

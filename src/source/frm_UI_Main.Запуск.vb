@@ -314,8 +314,6 @@ Partial Public Class frm_UI_Main
 			Dim Кнопка As Button = arrButtons(i)
 			' The shared button image is stretched to each button's own size.
 			Dim buttonBitmap As New Bitmap(Кнопка.Width, Кнопка.Height)
-			Dim result As Graphics = Graphics.FromImage(buttonBitmap)
-			result.Dispose()
 			Dim buttonImage As New Bitmap(My.Resources.button)
 
 			Using grfx As Graphics = Graphics.FromImage(buttonBitmap)

@@ -24,14 +24,13 @@ Partial Public Class frm_UI_Main
             СуществуетВзвод = 1
         End If
         If СуществуетВзвод = 0 Then
-            Dim pict As New Bitmap(Button_Взвод.Width, Button_Взвод.Height), g As Graphics = Graphics.FromImage(pict)
+            Dim pict As New Bitmap(Button_Взвод.Width, Button_Взвод.Height)
             Dim pictureColor As New Bitmap(My.Resources.button)
             Using gr As Graphics = Graphics.FromImage(pict)
                 Using bm As New Bitmap(pictureColor)
                     gr.DrawImage(bm, 0, 0, pict.Width, pict.Height)
                 End Using
             End Using
-            g.Dispose()
             pictureColor.Dispose()
             Button_Взвод.Image = pict
         ElseIf СуществуетВзвод = ПокраситьЕщеРаз Then
