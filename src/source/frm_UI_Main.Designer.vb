@@ -176,7 +176,7 @@ Partial Class frm_UI_Main
         Me.Label_ТаблицаРезультатов.Location = New System.Drawing.Point(25, 422)
         Me.Label_ТаблицаРезультатов.Name = "Label_ТаблицаРезультатов"
         Me.Label_ТаблицаРезультатов.Size = New System.Drawing.Size(248, 18)
-        Me.Label_ТаблицаРезультатов.TabIndex = WM_SETTEXT
+        Me.Label_ТаблицаРезультатов.TabIndex = 12
         Me.Label_ТаблицаРезультатов.Text = "Label_ТаблицаРезультатов"
         Me.Label_ТаблицаРезультатов.Visible = False
         '

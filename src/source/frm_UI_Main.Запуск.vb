@@ -208,9 +208,9 @@ Partial Public Class frm_UI_Main
 		Label_проверкаПапки.Text = ""
 
 		Label_ПеретащитеРеплей.Font = шрифты.Использовать_Cuprum_Bold(14)
-		Label_обновление.Font = шрифты.Использовать_Cuprum_Regular(WM_SETTEXT)
-		Label_проверкаПапки.Font = шрифты.Использовать_Cuprum_Regular(WM_SETTEXT)
-		LinkNaForum.Font = шрифты.Использовать_Cuprum_Regular(WM_SETTEXT)
+		Label_обновление.Font = шрифты.Использовать_Cuprum_Regular(12)
+		Label_проверкаПапки.Font = шрифты.Использовать_Cuprum_Regular(12)
+		LinkNaForum.Font = шрифты.Использовать_Cuprum_Regular(12)
 
 		Dim BG As Bitmap
 
@@ -250,12 +250,12 @@ Partial Public Class frm_UI_Main
 		result.FillRectangle(b, 10, 58, 1008, 685)
 		Dim BGTitle As String = программаИмяВерсияДата & WoTdata.Совместимость
 
-		Dim arial As Font = шрифты.Использовать_Cuprum_Bold(WM_SETTEXT)
+		Dim шрифтЗаголовка As Font = шрифты.Использовать_Cuprum_Bold(12)
 		' Drawing the title in black one pixel to each side before the white pass gives it a dark
 		' outline.
-		result.DrawString(BGTitle, arial, Brushes.Black, 19, 20)
-		result.DrawString(BGTitle, arial, Brushes.Black, 21, 20)
-		result.DrawString(BGTitle, arial, Brushes.WhiteSmoke, 20, 20)
+		result.DrawString(BGTitle, шрифтЗаголовка, Brushes.Black, 19, 20)
+		result.DrawString(BGTitle, шрифтЗаголовка, Brushes.Black, 21, 20)
+		result.DrawString(BGTitle, шрифтЗаголовка, Brushes.WhiteSmoke, 20, 20)
 
 		result.Dispose()
 		b.Dispose()
