@@ -115,7 +115,9 @@ Partial Public Class frm_UI_BattleResult
         '*****************************************************************************************
 
         memGraphics.Dispose()
+        Dim прежнийФон As Image = Me.BackgroundImage
         Me.BackgroundImage = memBitmap
+        If прежнийФон IsNot Nothing Then прежнийФон.Dispose()
 
         АктивироватьКнопкуЗакрытия()
     End Sub 'отрисовка изначального фона

@@ -303,9 +303,11 @@ Partial Public Class frm_UI_BattleResult
         drawBshGreen.Dispose()
         drawBshRed.Dispose()
         End Using
+        Dim прежняяПолоса As Image = PictureBox_TopLine.Image
         PictureBox_TopLine.Image = bmpTopCaptures
 
         PictureBox_TopLine.Image = bmpTopCaptures
+        If прежняяПолоса IsNot Nothing Then прежняяПолоса.Dispose()
         ' The box height comes from высотаЛинииСчёта, not from the bitmap, so the strip's visible
         ' height follows that field.
         PictureBox_TopLine.Size = New Size(TopBitmapWidth, высотаЛинииСчёта)

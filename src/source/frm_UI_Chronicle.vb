@@ -348,6 +348,7 @@ Public Class frm_UI_Chronicle
         Dim КартинкаВзвода As Bitmap = GetBmp.FromSource(ThisReplay.Arena.Gamers(battle_id).КартинкаВзвода, FromResorces)
         If FromResorces Then
             ГО.DrawImage(КартинкаВзвода, 73, 1, 18, 20)
+            КартинкаВзвода.Dispose()
         End If
 
         Dim НашаМашинаКратко = ThisReplay.Arena.Gamers(battle_id).Vehicles("0").Prefs.МашинаКратко
@@ -434,6 +435,7 @@ Public Class frm_UI_Chronicle
 
 
         ГО.DrawString(ИтоговыйРазмерИмениКлана, ТипШрифта, Кисть, BulletPoint, 0)
+        ГО.Dispose()
 
         Return ИтоговаяКартинка
 
