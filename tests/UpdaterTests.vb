@@ -51,7 +51,14 @@ Public Class UpdaterTests
         Dim кончилась As ManualResetEventSlim = НачатьПрограмму()
         Dim конец As Date = Now.AddSeconds(60)
         While Not кончилась.IsSet AndAlso Now < конец
-            For Each окно As Form In Application.OpenForms.OfType(Of Form).ToList()
+            Dim окна As List(Of Form)
+            Try
+                окна = Application.OpenForms.OfType(Of Form).ToList()
+            Catch ex As InvalidOperationException
+                ' The window thread changed the list meanwhile: it is read again.
+                Continue While
+            End Try
+            For Each окно As Form In окна
                 ' Mono's message box keeps its text in this field.
                 Dim текст = окно.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                 ' A box answered stays open for a moment; it is read once.
