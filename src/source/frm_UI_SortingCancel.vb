@@ -22,7 +22,7 @@ Public Class frm_UI_SortingCancel
     Dim statusTxt As String
 #End Region
 #End Region
-    Declare Function GetTickCount Lib "kernel32" () As Long
+    Declare Function GetTickCount Lib "kernel32" Alias "GetTickCount64" () As Long
     Private путь As String
     Private неУдаленныеПапки As Integer
     Private Dirs As New ArrayList
@@ -379,12 +379,12 @@ Public Class frm_UI_SortingCancel
             завершитьПрогноз = False
         Else
             ' A value of 0 means timing has not started. The finish branch resets it to 0.
-            If startTics = 0 Then startTics = (Environment.TickCount And &HFFFFFFFFL)
+            If startTics = 0 Then startTics = GetTickCount()
 
             If сделатьПаузу And pauseTics = 0 Then
-                pauseTics = (Environment.TickCount And &HFFFFFFFFL)
+                pauseTics = GetTickCount()
             ElseIf Not сделатьПаузу And pauseTics > 0 Then
-                Dim buffer As Long = (Environment.TickCount And &HFFFFFFFFL)
+                Dim buffer As Long = GetTickCount()
                 ' While paused, pauseTics holds the pause start. For example, a pause from 5000 to
                 ' 8000 ms gives -3000 here, so startTics moves 3000 ms later and the paused time
                 ' is left out of the elapsed time.
@@ -398,7 +398,7 @@ Public Class frm_UI_SortingCancel
                     If Not lastVal = проверено Then
                         ' Average time per file times the files left. For example, 10000 ms for 20
                         ' of 100 files gives 500 ms * 80 = 40000 ms.
-                        Dim oneTic As Long = ((Environment.TickCount And &HFFFFFFFFL) - startTics) / проверено * (всего - проверено)
+                        Dim oneTic As Long = (GetTickCount() - startTics) / проверено * (всего - проверено)
                         Dim newtime As Date = Now.AddMilliseconds(oneTic)
                         прогноз = newtime
                         lastVal = проверено
