@@ -194,4 +194,24 @@ Public Class MainWindowTests
         окно.Invoke(Sub() окно.Close())
     End Sub
 
+    <Fact>
+    Public Sub ПеретаскиваниеСпискаПапок_иРеплеяВоВремяЧтения_НеЗапускаетЗанятоеЧтение()
+        Dim окно As frm_UI_Main = Открыть()
+        Dim первая As String = НоваяПапкаРеплеев(), вторая As String = НоваяПапкаРеплеев()
+        Dim список As New DragEventArgs(New DataObject(DataFormats.Text, первая & vbNewLine & вторая), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
+        окно.Invoke(Sub() окно.DragNDrop(список))
+        Assert.True(ЖдатьНаФорме(окно, Function() Not окно.BW_проверкаПапки.IsBusy AndAlso Not окно.СчитатьИнфуИзРеплея.IsBusy))
+        Assert.Equal(первая, Path.GetDirectoryName(ThisReplay.FileOnHdd.Adress))
+
+        Dim файлы() As String = Directory.GetFiles(вторая, "*.wotreplay").OrderBy(Function(ф) ф).ToArray()
+        окно.Invoke(Sub()
+                        For Each файл In {файлы(0), файлы(1)}
+                            окно.DragNDrop(New DragEventArgs(New DataObject(DataFormats.FileDrop, {файл}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+                        Next
+                    End Sub)
+        Assert.True(ЖдатьНаФорме(окно, Function() Not окно.СчитатьИнфуИзРеплея.IsBusy))
+        Assert.Equal(файлы(0), ThisReplay.FileOnHdd.Adress)
+        Закрыть(окно)
+    End Sub
+
 End Class

@@ -12,8 +12,8 @@ Partial Public Class frm_UI_Main
     'Helpers
     Public Sub DragNDrop(e As DragEventArgs)
         ' A second RunWorkerAsync on a busy BackgroundWorker throws, so drops are refused while a
-        ' folder is being scanned.
-        If BW_проверкаПапки.IsBusy = True Then
+        ' folder is being scanned or a replay is being read.
+        If BW_проверкаПапки.IsBusy = True Or СчитатьИнфуИзРеплея.IsBusy = True Then
             e.Effect = DragDropEffects.None
             Exit Sub
         End If
@@ -60,7 +60,7 @@ Partial Public Class frm_UI_Main
             Dim strarr() As String = Split((e.Data.GetData(DataFormats.Text, True)), vbNewLine)
             Dim strCount As Integer = strarr.Count - 1
 
-            ' Stops at the first line naming a replay. Folder lines before it each start a folder
+            ' Stops at the first line naming a replay or an existing folder; a folder starts a folder
             ' scan.
             For i = 0 To strCount
                 Dim s = strarr(i)
@@ -74,6 +74,7 @@ Partial Public Class frm_UI_Main
                 ElseIf IO.Directory.Exists(s) Then
                     папкаДляПроверки = s
                     ПроверитьДропнутуюПапку()
+                    Exit For
                 End If
             Next
 
