@@ -224,4 +224,25 @@ Public Class PlaybackTests
         окно.Invoke(Sub() окно.Close())
     End Sub
 
+    ''' <summary>
+    ''' At the start, the client that the system opens replays with (the registry's command) is
+    ''' looked at as well; its version.xml may name no build.
+    ''' </summary>
+    <Fact>
+    Public Sub ПриЗапускеКлиентИзРеестраСВерсиейБезСборки_НеМешаетОткрытьРеплей()
+        Dim папка As String = ПапкаКлиентов("v.1.14.0.5")
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Classes\.wotreplay\shell\open\command", "",
+                                      """" & Path.Combine(ПапкаКлиента(папка, 0), "worldoftanks.exe") & """ ""%1""")
+        ОшибкиОкон.Clear()
+        Try
+            loadingComplete = False
+            Dim реплей As String = Nothing
+            Dim окно = ОткрытьРеплей(реплей)
+            окно.Invoke(Sub() окно.Close())
+            Assert.Empty(ОшибкиОкон)
+        Finally
+            My.Computer.Registry.CurrentUser.DeleteSubKeyTree("Software\Classes\.wotreplay\shell\open")
+        End Try
+    End Sub
+
 End Class

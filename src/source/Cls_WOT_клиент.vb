@@ -145,7 +145,7 @@ Public Class Cls_WOT_клиент
                         результат = Replace(результат, "<version>", "")
                         результат = Replace(результат, "</version>", "")
                         результат = Replace(результат, "v.", "")
-                        результат = Left(результат, InStr(результат, "#") - 1)
+                        If InStr(результат, "#") > 0 Then результат = Left(результат, InStr(результат, "#") - 1)
                         Exit For
                     End If
                 Next
@@ -180,6 +180,7 @@ Public Class Cls_WOT_клиент
         End If
         '----найти папку updates и там брать нужный пакет 'XXX.wotapp.client.wgpkg
         Dim locUpdatesDir As String = папкаИгры & "\updates"
+        If Not Directory.Exists(locUpdatesDir) Then Exit Sub
         Dim locUpdateDirs() As String = Directory.GetDirectories(locUpdatesDir)
         Dim найденныйПакет As String = ""
         For Each locDir As String In locUpdateDirs
