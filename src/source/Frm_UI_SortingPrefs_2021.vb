@@ -650,7 +650,11 @@ Public Class Frm_UI_SortingPrefs_2021
         'создаем массив из обновлённой папки
         Dim listWot As New List(Of String)
         listWot.AddRange(Directory.GetFiles(filePath, "*.wotreplay"))
-        MsgBox(результат, MsgBoxStyle.OkOnly, "Задание завершено!")
+        If e.Error IsNot Nothing Then
+            MsgBox("При сортировке произошла ошибка:" & vbNewLine & vbNewLine & e.Error.ToString, MsgBoxStyle.Exclamation)
+        Else
+            MsgBox(результат, MsgBoxStyle.OkOnly, "Задание завершено!")
+        End If
 
         frm_UI_Main.ПсевдоДроп_2021(listWot)
         Me.Close()
