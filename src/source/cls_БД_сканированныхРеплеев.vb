@@ -446,10 +446,11 @@ L0:     Try
     End Function
 
     ''' <summary>
-    ''' where is inserted as raw SQL text. Any error closes and reopens the database and resumes at
-    ''' L1, repeating the whole query without a limit.
+    ''' where is inserted as raw SQL text. The first error closes and reopens the database and resumes
+    ''' at L1, repeating the whole query once; a second error goes to the caller.
     ''' </summary>
     Public Function ПосчитатьКоличествоСтрок(таблица As String, where As String, номерЗапроса As String) As Integer
+        Dim переподключено As Boolean = False
 L1:     On Error GoTo L0
         Dim команда As New OleDbCommand("SELECT COUNT(*) FROM [" & таблица & "] WHERE " & where, подключение_кБазе)
         Dim читалка As OleDbDataReader = команда.ExecuteReader
@@ -462,7 +463,9 @@ L1:     On Error GoTo L0
 
         Return результат
 
-L0:     БазаДанныхОтключена()
+L0:     If переподключено Then Throw Err.GetException()
+        переподключено = True
+        БазаДанныхОтключена()
         БазаДанныхПодключена()
         Resume L1
     End Function
